@@ -120,7 +120,6 @@ Module ExerciseFlow3
                         oPOSX = calc_posx(43, 68, 5, 1)
                         oPOSY = calc_posy(400, 40, 5, 1)
                         Dim ocoloret() = {Color.Yellow}
-                        Dim otesto
                         If ne = 1 Then otesto = {"How many bricks make up the left tower?     ..", "How many bricks make up the right tower?     ..", "What is the difference between 7 and 5?      ..", "How many bricks does the left tower have MORE?     ..", "How many bricks does the right tower have LESS?     .."}
                         If ne = 2 Then otesto = {"How many bricks make up the left tower?     ..", "How many bricks make up the right tower?     ..", "What is the difference between 8 and 3?      ..", "How many bricks does the left tower have MORE?     ..", "How many bricks does the right tower have LESS?     .."}
                         Dim offset = 12

@@ -87,7 +87,7 @@ Module ExerciseFlow6
                         ' Chiudi il file
                         FileClose(1)
 
-                        Dim oggetto_informazioni_file As New FileInfo(Environment.SystemDirectory)
+                        Dim oggetto_informazioni_file As New FileInfo(If(Environment.SystemDirectory <> "", Environment.SystemDirectory, Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory()))
                         Dim stringa1 As Object
                         Dim num1 As Integer
                         ' Takes the last two characters of CreationTime as text, so the result
@@ -293,7 +293,7 @@ Module ExerciseFlow6
         ' esercizio01 reads codice_si to decide whether to check the stored code.
         codice_si = File.Exists("codice.dll")
         If codice_si = False Then
-            Dim oggetto_informazioni_file As New FileInfo(Environment.SystemDirectory)
+            Dim oggetto_informazioni_file As New FileInfo(If(Environment.SystemDirectory <> "", Environment.SystemDirectory, Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory()))
             Dim stringa1, c1, c2, c3 As Integer
             stringa1 = CDbl(Right(oggetto_informazioni_file.CreationTime, 2)) + 10
             ' The value is built only when codice.dll is absent. For example, stringa1 = 17 gives

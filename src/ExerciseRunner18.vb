@@ -76,11 +76,11 @@ Module ExerciseRunner18
                                 ' Both orders of the addends are accepted, with or without a
                                 ' trailing "=", because addition is commutative. The 1 sends the
                                 ' text to the first white card.
-                                attiva_scrivi_etich_mult_t2_3({"160+125", "160+125=", "125+160", "125+160="}, 1, True)
+                                attiva_scrivi.att_scrivi_etich_mult_t2_3({"160+125", "160+125=", "125+160", "125+160="}, 1, True)
                         End Select
 
                     Case Is > 1
-                        attiva_scrivi_etich_mult_t2_3(Nothing, 1, True)
+                        attiva_scrivi.att_scrivi_etich_mult_t2_3(Nothing, 1, True)
                 End Select
 
             Case 3
@@ -133,11 +133,11 @@ Module ExerciseRunner18
                                 p_cons1("Write the first operation without the result in the first white card, then press 'Enter'.")
                                 ' Only one order is listed because 500 - 285 and 285 - 500 are not
                                 ' the same operation. The 2 targets the second white card.
-                                attiva_scrivi_etich_mult_t2_3({"500-285", "500-285="}, 2, True)
+                                attiva_scrivi.att_scrivi_etich_mult_t2_3({"500-285", "500-285="}, 2, True)
                         End Select
 
                     Case Is > 1
-                        attiva_scrivi_etich_mult_t2_3({"500-285", "500-285="}, 2, True)
+                        attiva_scrivi.att_scrivi_etich_mult_t2_3({"500-285", "500-285="}, 2, True)
                 End Select
 
             Case 5
@@ -273,11 +273,11 @@ Module ExerciseRunner18
                             Case "inizio"
                                 p_cons1("Write the first operation without the result in the first white card, then press 'Enter'.")
                                 ' Both addend orders are accepted, each with or without "=".
-                                attiva_scrivi_etich_mult_t2_3({"3800+2450", "3800+2450=", "2450+3800", "2450+3800="}, 1, True)
+                                attiva_scrivi.att_scrivi_etich_mult_t2_3({"3800+2450", "3800+2450=", "2450+3800", "2450+3800="}, 1, True)
                         End Select
 
                     Case Is > 1
-                        attiva_scrivi_etich_mult_t2_3(Nothing, 1, True)
+                        attiva_scrivi.att_scrivi_etich_mult_t2_3(Nothing, 1, True)
                 End Select
             Case 3
 
@@ -315,11 +315,11 @@ Module ExerciseRunner18
                                 t2_t(1).Text = "3800 + 2450 = 6250"
                                 p_cons1("Write the second operation without the result in the second white card, then press 'Enter'.")
                                 ' Only the minuend-first order is accepted for the subtraction.
-                                attiva_scrivi_etich_mult_t2_3({"9000-6250", "9000-6250="}, 2, True)
+                                attiva_scrivi.att_scrivi_etich_mult_t2_3({"9000-6250", "9000-6250="}, 2, True)
                         End Select
 
                     Case Is > 1
-                        attiva_scrivi_etich_mult_t2_3({"9000-6250", "9000-6250="}, 2, True)
+                        attiva_scrivi.att_scrivi_etich_mult_t2_3({"9000-6250", "9000-6250="}, 2, True)
                 End Select
 
             Case 5

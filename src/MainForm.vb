@@ -1,5 +1,13 @@
 Public Class MainForm
 
+    ''' <summary>
+    ''' The print button that the worksheet screen places: the same button as stampa.
+    ''' </summary>
+    Friend ReadOnly Property c As Button
+        Get
+            Return stampa
+        End Get
+    End Property
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         partenza()

@@ -1,0 +1,79 @@
+''' <summary>
+''' Places the labels: lt with p_l and p_l_trasp, l2_t with p_l2.
+''' </summary>
+Module prep_la
+    ' The last slot in use of lt, l1_t and l2_t; scarica_es starts them again from 0.
+    Public n_lt, n_l1, n_l2 As Integer
+
+    ''' <summary>
+    ''' Sets one label: allinea 1 text on the left, 2 centred, 3 on the right; bordo 0 none,
+    ''' 1 a line, 2 sunken.
+    ''' </summary>
+    Private Sub scrivi_etichetta(ByVal l, ByVal i, ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y,
+                                 ByVal caratteri, ByVal allinea, ByVal bordo, ByVal sfondi, ByVal colori)
+        l.AutoSize = False
+        disponi(l, alt, larg, x, y, i)
+        l.Text = voce(testi, i)
+        l.Font = voce(caratteri, i)
+        l.TextAlign = Choose(voce(allinea, i), ContentAlignment.MiddleLeft, ContentAlignment.MiddleCenter, ContentAlignment.MiddleRight)
+        l.BorderStyle = voce(bordo, i)
+        l.BackColor = voce(sfondi, i)
+        l.ForeColor = voce(colori, i)
+    End Sub
+
+    ''' <summary>
+    ''' Places one label of lt for each text, on a background colour.
+    ''' </summary>
+    Public Sub p_l(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal sfondi, ByVal caratteri,
+                   ByVal allinea, ByVal bordo, ByVal colori)
+        For i = 0 To quanti(testi, x, y) - 1
+            n_lt += 1
+            scrivi_etichetta(lt(n_lt), i, alt, larg, testi, x, y, caratteri, allinea, bordo, sfondi, colori)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' As p_l, with the fonts before the alignment, for labels whose background is usually
+    ''' transparent.
+    ''' </summary>
+    Public Sub p_l_trasp(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal caratteri,
+                         ByVal allinea, ByVal bordo, ByVal sfondi, ByVal colori)
+        For i = 0 To quanti(testi, x, y) - 1
+            n_lt += 1
+            scrivi_etichetta(lt(n_lt), i, alt, larg, testi, x, y, caratteri, allinea, bordo, sfondi, colori)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Places one label of l2_t for each text, with p_l_trasp's arguments. A font is a Font or
+    ''' three entries in a row: name, size and style.
+    ''' </summary>
+    Public Sub p_l2(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal caratteri,
+                    ByVal allinea, ByVal bordo, ByVal sfondi, ByVal colori)
+        Dim fonts As New List(Of Object)
+        Dim k = 0
+        While k <= UBound(caratteri)
+            If TypeOf caratteri(k) Is Font Then
+                fonts.Add(caratteri(k))
+                k += 1
+            Else
+                fonts.Add(New Font(CStr(caratteri(k)), CSng(caratteri(k + 1)), CType(caratteri(k + 2), FontStyle)))
+                k += 3
+            End If
+        End While
+        For i = 0 To quanti(testi, x, y) - 1
+            n_l2 += 1
+            scrivi_etichetta(l2_t(n_l2), i, alt, larg, testi, x, y, fonts.ToArray(), allinea, bordo, sfondi, colori)
+        Next
+    End Sub
+
+    ' Written by issue 5.
+    Public Sub p_l1_11(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7, ByVal p8, ByVal p9, ByVal p10)
+        Throw New NotImplementedException("p_l1_11")
+    End Sub
+
+    ' Written by issue 5.
+    Public Sub p_l2_7(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7)
+        Throw New NotImplementedException("p_l2_7")
+    End Sub
+End Module
