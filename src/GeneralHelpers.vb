@@ -4,6 +4,8 @@
 Module GeneralHelpers
     ' The last event recorded: button, object name, index, x, y, action, key code, character code.
     Private ev_tasto, ev_oggetto, ev_indice, ev_x, ev_y, ev_azione, ev_codice, ev_carattere As Object
+    ' The last slot in use of each control array, by the array's name; scarica_es empties it.
+    Private usati As New Dictionary(Of String, Integer)
     ' Points a wrong answer costs, set with each instruction by prep_cons.p_cons8.
     Public punti_errore As Object = 1
 
@@ -99,13 +101,7 @@ Module GeneralHelpers
                 End If
             Next
         Next
-        prep_cb.n_ct = 0
-        prep_la.n_lt = 0
-        prep_la.n_l1 = 0
-        prep_la.n_l2 = 0
-        prep_tx.n_tt = 0
-        prep_tx.n_t1 = 0
-        prep_imm.n_pt = 0
+        usati.Clear()
         MainForm.rtb.Visible = False
         MainForm.p.Visible = False
         MainForm.sfondo.Visible = False
@@ -223,6 +219,17 @@ Module GeneralHelpers
         If e.Button = MouseButtons.Left Then Return 1
         If e.Button = MouseButtons.Right Then Return 2
         Return 0
+    End Function
+
+    ''' <summary>
+    ''' The next free slot of the control array named gruppo ("ct", "lt", "tt", ...): builders place
+    ''' their controls after those already placed on the screen.
+    ''' </summary>
+    Public Function prossimo(ByVal gruppo As String) As Integer
+        Dim n As Integer = 0
+        usati.TryGetValue(gruppo, n)
+        usati(gruppo) = n + 1
+        Return n + 1
     End Function
 
     Public Function calc2_posx(ByVal inizio, ByVal passo, ByVal righe, ByVal colonne) As Object

@@ -3,16 +3,12 @@
 ''' entry serves them all.
 ''' </summary>
 Module prep_cb
-    ' The last slot of ct in use; scarica_es starts it again from 0.
-    Public n_ct As Integer
-
     ''' <summary>
     ''' Places one button of ct for each text, after those already placed.
     ''' </summary>
     Public Sub p_c(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal colori, ByVal caratteri)
         For i = 0 To quanti(testi, x, y) - 1
-            n_ct += 1
-            Dim b = ct(n_ct)
+            Dim b = ct(prossimo("ct"))
             disponi(b, alt, larg, x, y, i)
             b.Text = voce(testi, i)
             b.BackColor = voce(colori, i)

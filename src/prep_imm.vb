@@ -2,17 +2,13 @@
 ''' Places the pictures of pt.
 ''' </summary>
 Module prep_imm
-    ' The last slot of pt in use; scarica_es starts it again from 0.
-    Public n_pt As Integer
-
     ''' <summary>
     ''' Places one picture of pt for each image: modi is the PictureBoxSizeMode, bordi the
     ''' BorderStyle.
     ''' </summary>
     Public Sub p_im(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal immagini, ByVal modi, ByVal bordi)
         For i = 0 To quanti(immagini, x, y) - 1
-            n_pt += 1
-            Dim p = pt(n_pt)
+            Dim p = pt(prossimo("pt"))
             disponi(p, alt, larg, x, y, i)
             p.Image = voce(immagini, i)
             p.SizeMode = voce(modi, i)

@@ -2,9 +2,6 @@
 ''' Places the labels: lt with p_l and p_l_trasp, l2_t with p_l2.
 ''' </summary>
 Module prep_la
-    ' The last slot in use of lt, l1_t and l2_t; scarica_es starts them again from 0.
-    Public n_lt, n_l1, n_l2 As Integer
-
     ''' <summary>
     ''' Sets one label: allinea 1 text on the left, 2 centred, 3 on the right; bordo 0 none,
     ''' 1 a line, 2 sunken.
@@ -27,8 +24,7 @@ Module prep_la
     Public Sub p_l(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal sfondi, ByVal caratteri,
                    ByVal allinea, ByVal bordo, ByVal colori)
         For i = 0 To quanti(testi, x, y) - 1
-            n_lt += 1
-            scrivi_etichetta(lt(n_lt), i, alt, larg, testi, x, y, caratteri, allinea, bordo, sfondi, colori)
+            scrivi_etichetta(lt(prossimo("lt")), i, alt, larg, testi, x, y, caratteri, allinea, bordo, sfondi, colori)
         Next
     End Sub
 
@@ -39,8 +35,7 @@ Module prep_la
     Public Sub p_l_trasp(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal caratteri,
                          ByVal allinea, ByVal bordo, ByVal sfondi, ByVal colori)
         For i = 0 To quanti(testi, x, y) - 1
-            n_lt += 1
-            scrivi_etichetta(lt(n_lt), i, alt, larg, testi, x, y, caratteri, allinea, bordo, sfondi, colori)
+            scrivi_etichetta(lt(prossimo("lt")), i, alt, larg, testi, x, y, caratteri, allinea, bordo, sfondi, colori)
         Next
     End Sub
 
@@ -62,8 +57,7 @@ Module prep_la
             End If
         End While
         For i = 0 To quanti(testi, x, y) - 1
-            n_l2 += 1
-            scrivi_etichetta(l2_t(n_l2), i, alt, larg, testi, x, y, fonts.ToArray(), allinea, bordo, sfondi, colori)
+            scrivi_etichetta(l2_t(prossimo("l2_t")), i, alt, larg, testi, x, y, fonts.ToArray(), allinea, bordo, sfondi, colori)
         Next
     End Sub
 

@@ -2,9 +2,6 @@
 ''' Places the text boxes: tt with p_t, t1_t with p_t1_10.
 ''' </summary>
 Module prep_tx
-    ' The last slot of tt and of t1_t in use; scarica_es starts them again from 0.
-    Public n_tt, n_t1 As Integer
-
     Private Sub scrivi_casella(ByVal t, ByVal i, ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y,
                                ByVal sfondi, ByVal colori, ByVal caratteri)
         t.Multiline = True
@@ -20,8 +17,7 @@ Module prep_tx
     ''' </summary>
     Public Sub p_t(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal sfondi, ByVal colori, ByVal caratteri)
         For i = 0 To quanti(testi, x, y) - 1
-            n_tt += 1
-            scrivi_casella(tt(n_tt), i, alt, larg, testi, x, y, sfondi, colori, caratteri)
+            scrivi_casella(tt(prossimo("tt")), i, alt, larg, testi, x, y, sfondi, colori, caratteri)
         Next
     End Sub
 
@@ -30,8 +26,7 @@ Module prep_tx
     ''' </summary>
     Public Sub p_t1_10(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal sfondi, ByVal colori, ByVal caratteri)
         For i = 0 To quanti(testi, x, y) - 1
-            n_t1 += 1
-            scrivi_casella(t1_t(n_t1), i, alt, larg, testi, x, y, sfondi, colori, caratteri)
+            scrivi_casella(t1_t(prossimo("t1_t")), i, alt, larg, testi, x, y, sfondi, colori, caratteri)
         Next
     End Sub
 
