@@ -112,18 +112,184 @@ Module attiva
         Throw New NotImplementedException("att_ass_im")
     End Sub
 
-    ' Written by issue 10.
-    Public Sub att_spost_im_ins1_ok(ByVal p1, ByVal p2)
-        Throw New NotImplementedException("att_spost_im_ins1_ok")
+    ' The drag of a picture of pt: the slot held (0 none), where the mouse took it and where it
+    ' was before, to send it back after a wrong move.
+    Private trascinato As Integer
+    Private presa As Point
+    Private partenza As Point
+    Private trascina_pronto As Boolean
+
+    Private Sub pt_MouseMove(sender As Object, e As MouseEventArgs)
+        If trascinato = 0 OrElse Not sender Is pt(trascinato) Then Return
+        sender.Left += e.X - presa.X
+        sender.Top += e.Y - presa.Y
     End Sub
 
-    ' Written by issue 10.
-    Public Sub att_spost_im_ins1_ok2(ByVal p1, ByVal p2, ByVal p3, ByVal p4)
-        Throw New NotImplementedException("att_spost_im_ins1_ok2")
+    ''' <summary>
+    ''' Readies the drag of the pictures of pt (the moving handler, once): a picture taken follows
+    ''' the mouse until mouseup.
+    ''' </summary>
+    Private Sub prepara_trascina()
+        trascinato = 0
+        If trascina_pronto Then Return
+        For i = 1 To UBound(pt)
+            AddHandler CType(pt(i), Control).MouseMove, AddressOf pt_MouseMove
+        Next
+        trascina_pronto = True
     End Sub
 
-    ' Written by issue 10.
-    Public Sub att_spost_im_ins1_ins2_ok(ByVal p1, ByVal p2, ByVal p3)
-        Throw New NotImplementedException("att_spost_im_ins1_ins2_ok")
+    ''' <summary>
+    ''' Follows the last event on the pictures: a left mousedown on a picture listed in
+    ''' trascinabili (any picture shown when Nothing) takes it; the mouseup that lets it go gives
+    ''' back its slot. Any other event gives 0.
+    ''' </summary>
+    Private Function trascina(ByVal trascinabili) As Integer
+        If memorizza(, , , , , , , , , , , True) <> "pt" Then Return 0
+        Dim azione = memorizza(, , , , , , , , , , , , , True)
+        Dim k As Integer = memorizza(, , , , , , , , True)
+        Dim x = memorizza(, , , , , , , , , True)
+        Dim y = memorizza(, , , , , , , , , , True)
+        If azione = "mousedown" Then
+            trascinato = 0
+            If memorizza(, , , , , , , True) <> 1 Or Not pt(k).Visible Or Not pt(k).Enabled Then Return 0
+            If trascinabili IsNot Nothing AndAlso Not in_lista(trascinabili, k) Then Return 0
+            trascinato = k
+            presa = New Point(x, y)
+            partenza = pt(k).Location
+            pt(k).BringToFront()
+            Return 0
+        End If
+        If azione <> "mouseup" Or k = 0 Or k <> trascinato Then Return 0
+        pt(k).Left += x - presa.X
+        pt(k).Top += y - presa.Y
+        trascinato = 0
+        Return k
+    End Function
+
+    ''' <summary>
+    ''' Whether picture k of pt lies wholly inside the ellipse drawn in the box of insieme.
+    ''' </summary>
+    Private Function dentro(ByVal k, ByVal insieme) As Boolean
+        Dim cx = insieme.Left + insieme.Width / 2, cy = insieme.Top + insieme.Height / 2
+        For Each px In New Integer() {pt(k).Left, pt(k).Right}
+            For Each py In New Integer() {pt(k).Top, pt(k).Bottom}
+                If ((px - cx) / (insieme.Width / 2)) ^ 2 + ((py - cy) / (insieme.Height / 2)) ^ 2 > 1 Then Return False
+            Next
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Whether lista holds k.
+    ''' </summary>
+    Private Function in_lista(ByVal lista, ByVal k) As Boolean
+        For Each v In lista
+            If v = k Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The child drags pictures 1 to quanti_im of pt into the subset B, the second ellipse of
+    ''' p_2elliss (lin_t(2)). A picture let go inside B that is not in soluzione is a wrong move: it
+    ''' goes back. When every picture of soluzione lies inside B the subset is right.
+    ''' </summary>
+    Public Sub att_spost_im_ins1_ok(ByVal soluzione, ByVal quanti_im)
+        If sotto_es = 1 Then
+            prepara_trascina()
+            sotto_es = 2
+            Return
+        End If
+        If sotto_es = 3 Then
+            If memorizza(, , , , , , , , , , , True) = "inizio" Then fine()
+            Return
+        End If
+        Dim trascinabili(quanti_im - 1) As Object
+        For i = 1 To quanti_im
+            trascinabili(i - 1) = i
+        Next
+        Dim k = trascina(trascinabili)
+        If k = 0 Then Return
+        If dentro(k, lin_t(2)) And Not in_lista(soluzione, k) Then
+            errore()
+            pt(k).Location = partenza
+            Return
+        End If
+        For Each s In soluzione
+            If Not dentro(s, lin_t(2)) Then Return
+        Next
+        esatto()
+        p_inizio(3, True)
+    End Sub
+
+    ''' <summary>
+    ''' The child drags pictures of trascinabili into the set drawn in lin_t(insieme), then presses
+    ''' Enter: right when exactly numero of them lie inside it. scorri goes to p_inizio.
+    ''' </summary>
+    Public Sub att_spost_im_ins1_ok2(ByVal trascinabili, ByVal numero, ByVal insieme, ByVal scorri)
+        If sotto_es = 1 Then
+            prepara_trascina()
+            MainForm.ok.Focus()
+            sotto_es = 2
+            Return
+        End If
+        Dim oggetto = memorizza(, , , , , , , , , , , True)
+        If sotto_es = 3 Then
+            If oggetto = "inizio" Then fine()
+            Return
+        End If
+        If oggetto = "pt" Then
+            trascina(trascinabili)
+            MainForm.ok.Focus()
+            Return
+        End If
+        If oggetto <> "ok" Then Return
+        ' Enter on ok comes as its click or as its keydown.
+        If memorizza(, , , , , , , , , , , , , True) = "keydown" AndAlso memorizza(, , , , , , , , , , , , , , , True) <> Keys.Enter Then Return
+        Dim n = 0
+        For Each k In trascinabili
+            If dentro(k, lin_t(insieme)) Then n += 1
+        Next
+        If n <> numero Then
+            errore()
+            MainForm.ok.Focus()
+            Return
+        End If
+        esatto()
+        p_inizio(3, scorri)
+    End Sub
+
+    ''' <summary>
+    ''' The child drags the pictures of pt into two sets: those of ins1 inside the first ellipse of
+    ''' p_2elliss (lin_t(1)), those of ins2 inside the second (lin_t(2)), those of both inside both.
+    ''' A picture let go inside a set in a way that does not match its lists is a wrong move: it
+    ''' goes back. When every picture of the lists is in place the sets are right; scorri goes to
+    ''' p_inizio.
+    ''' </summary>
+    Public Sub att_spost_im_ins1_ins2_ok(ByVal ins1, ByVal ins2, ByVal scorri)
+        If sotto_es = 1 Then
+            prepara_trascina()
+            sotto_es = 2
+            Return
+        End If
+        If sotto_es = 3 Then
+            If memorizza(, , , , , , , , , , , True) = "inizio" Then fine()
+            Return
+        End If
+        Dim k = trascina(Nothing)
+        If k = 0 Then Return
+        Dim in1 = dentro(k, lin_t(1)), in2 = dentro(k, lin_t(2))
+        If (in1 Or in2) And (in1 <> in_lista(ins1, k) Or in2 <> in_lista(ins2, k)) Then
+            errore()
+            pt(k).Location = partenza
+            Return
+        End If
+        For Each lista In New Object() {ins1, ins2}
+            For Each s In lista
+                If dentro(s, lin_t(1)) <> in_lista(ins1, s) Or dentro(s, lin_t(2)) <> in_lista(ins2, s) Then Return
+            Next
+        Next
+        esatto()
+        p_inizio(3, scorri)
     End Sub
 End Module

@@ -60,8 +60,8 @@ Module prep_testo
             "as an error. Press 'Enter' to go to the next box."
         spieg_spost_im_ins1_ok = "Drag each object with the mouse into the set where it belongs. Objects that do " &
             "not belong to the set stay outside. A wrong move counts as an error."
-        spieg_spost_im_ins1_ok2 = "Drag into the set the objects the instruction asks for, then count those that " &
-            "are left: that is the result of the subtraction."
+        spieg_spost_im_ins1_ok2 = "Drag into the red set as many objects as the missing number: that is the result " &
+            "of the subtraction. Then press 'Enter'; a wrong number counts as an error."
         spieg_stampa = "Here are the worksheets of this lesson. Use 'previous' and 'next' to look through them, " &
             "and the print button to print the sheet that is shown."
     End Sub

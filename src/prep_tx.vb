@@ -50,9 +50,15 @@ Module prep_tx
         Throw New NotImplementedException("p_t2_7")
     End Sub
 
-    ' Written by issue 10.
-    Public Sub p_t_7_bis(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7)
-        Throw New NotImplementedException("p_t_7_bis")
+    ''' <summary>
+    ''' Places one box of tt for each text, in black on sfondi; caratteri are the sizes of the
+    ''' arial bold font, one for each box.
+    ''' </summary>
+    Public Sub p_t_7_bis(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal testi, ByVal caratteri, ByVal sfondi)
+        For i = 0 To quanti(testi, x, y) - 1
+            scrivi_casella(tt(prossimo("tt")), i, alt, larg, testi, x, y, sfondi, Color.Black,
+                           New Font("arial", voce(caratteri, i) * rsh, FontStyle.Bold))
+        Next
     End Sub
 
     ' Written by issue 11.
