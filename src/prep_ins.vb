@@ -4,20 +4,30 @@
 ''' </summary>
 Module prep_ins
     ''' <summary>
-    ''' Draws one ellipse in picture c, alt high and larg wide at x, y: a line spessore wide in
-    ''' colore on a transparent ground.
+    ''' Places each box of caselle at x, y, alt high and larg wide (entry i for box i), then draws
+    ''' in it the ellipse of each box, with a line spessore wide in colori: where two boxes overlap,
+    ''' each shows both lines.
     ''' </summary>
-    Private Sub disegna_elliss(ByVal c, ByVal x, ByVal y, ByVal alt, ByVal larg, ByVal colore, ByVal spessore)
-        disponi(c, alt, larg, x, y, 0)
-        Dim b As New Bitmap(CInt(c.Width), CInt(c.Height))
-        Using g = Graphics.FromImage(b), penna As New Pen(CType(colore, Color), CSng(spessore * rs))
-            g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-            Dim m As Single = spessore * rs / 2
-            g.DrawEllipse(penna, m, m, b.Width - 2 * m - 1, b.Height - 2 * m - 1)
-        End Using
-        c.BackColor = Color.Transparent
-        c.SizeMode = PictureBoxSizeMode.Normal
-        c.Image = b
+    Private Sub disegna_elliss(ByVal caselle, ByVal x, ByVal y, ByVal alt, ByVal larg, ByVal colori, ByVal spessore)
+        For i = 0 To UBound(caselle)
+            disponi(caselle(i), alt, larg, x, y, i)
+        Next
+        Dim m As Single = spessore * rs / 2
+        For Each c In caselle
+            Dim b As New Bitmap(CInt(c.Width), CInt(c.Height))
+            Using g = Graphics.FromImage(b)
+                g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+                For i = 0 To UBound(caselle)
+                    Dim e = caselle(i)
+                    Using penna As New Pen(CType(voce(colori, i), Color), CSng(spessore * rs))
+                        g.DrawEllipse(penna, e.Left - c.Left + m, e.Top - c.Top + m, e.Width - 2 * m - 1, e.Height - 2 * m - 1)
+                    End Using
+                Next
+            End Using
+            c.BackColor = Color.Transparent
+            c.SizeMode = PictureBoxSizeMode.Normal
+            c.Image = b
+        Next
     End Sub
 
     ''' <summary>
@@ -25,23 +35,23 @@ Module prep_ins
     ''' the second at x2, y2 in colore2. Both lines are spessore wide.
     ''' </summary>
     Public Sub p_2elliss(ByVal x1, ByVal x2, ByVal y1, ByVal y2, ByVal alt1, ByVal alt2, ByVal larg1, ByVal larg2, ByVal colore1, ByVal colore2, ByVal spessore)
-        disegna_elliss(lin_t(prossimo("lin_t")), x1, y1, alt1, larg1, colore1, spessore)
-        disegna_elliss(lin_t(prossimo("lin_t")), x2, y2, alt2, larg2, colore2, spessore)
+        disegna_elliss(New Object() {lin_t(prossimo("lin_t")), lin_t(prossimo("lin_t"))}, New Object() {x1, x2}, New Object() {y1, y2},
+                       New Object() {alt1, alt2}, New Object() {larg1, larg2}, New Object() {colore1, colore2}, spessore)
     End Sub
 
     ''' <summary>
     ''' As p_2elliss, in elliss_t, for screens whose lines (the column grid) take lin_t.
     ''' </summary>
     Public Sub p_2elliss_bis(ByVal x1, ByVal x2, ByVal y1, ByVal y2, ByVal alt1, ByVal alt2, ByVal larg1, ByVal larg2, ByVal colore1, ByVal colore2, ByVal spessore)
-        disegna_elliss(elliss_t(prossimo("elliss_t")), x1, y1, alt1, larg1, colore1, spessore)
-        disegna_elliss(elliss_t(prossimo("elliss_t")), x2, y2, alt2, larg2, colore2, spessore)
+        disegna_elliss(New Object() {elliss_t(prossimo("elliss_t")), elliss_t(prossimo("elliss_t"))}, New Object() {x1, x2}, New Object() {y1, y2},
+                       New Object() {alt1, alt2}, New Object() {larg1, larg2}, New Object() {colore1, colore2}, spessore)
     End Sub
 
     ''' <summary>
     ''' One set in lin_t at x, y, alt high and larg wide, with a line spessore wide in colore.
     ''' </summary>
     Public Sub p_elliss(ByVal x, ByVal y, ByVal alt, ByVal larg, ByVal colore, ByVal spessore)
-        disegna_elliss(lin_t(prossimo("lin_t")), x, y, alt, larg, colore, spessore)
+        disegna_elliss(New Object() {lin_t(prossimo("lin_t"))}, x, y, alt, larg, colore, spessore)
     End Sub
 
     ''' <summary>
