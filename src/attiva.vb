@@ -26,7 +26,7 @@ Module attiva
             avvio_vel = Now
             MainForm.timer.Enabled = True
             sotto_es = 2
-            tt(1).Focus()
+            scrivi_in(tt(1))
             Return
         End If
 
@@ -50,7 +50,7 @@ Module attiva
                 riga_vel = 1
                 scritto_vel = ""
                 avvio_vel = Now
-                tt(1).Focus()
+                scrivi_in(tt(1))
             End If
             Return
         End If
@@ -62,7 +62,7 @@ Module attiva
         Dim risposta As String = risposte(riga_vel - 1)
         If Not risposta.StartsWith(scritto_vel & cifra) Then
             errore()
-            tt(riga_vel).Focus()
+            scrivi_in(tt(riga_vel))
             Return
         End If
         scritto_vel = scritto_vel & cifra
@@ -78,7 +78,7 @@ Module attiva
             p_cons1("Well done: the table took " & Format(tempo, "0.0") & " seconds.")
             p_inizio(3, True)
         Else
-            tt(riga_vel).Focus()
+            scrivi_in(tt(riga_vel))
         End If
     End Sub
 

@@ -14,25 +14,116 @@ Public Class FrameTests
     End Sub
 
     ''' <summary>
-    ''' Types the results of the table's rows, one row after the other, as the child does.
+    ''' The rows of the table on the screen, "6x4=" and so on, worked out as the child does.
     ''' </summary>
-    Private Shared Sub TypeTable(results As String())
-        For r = 0 To results.Length - 1
-            TP.Type(tt(r + 1), results(r))
+    Private Shared Function Results() As String()
+        Dim r As New List(Of String)
+        For i = 1 To 10
+            Dim f = Split(Replace(tt(i).Text, "=", ""), "x")
+            r.Add(CStr(CInt(f(0)) * CInt(f(1))))
+        Next
+        Return r.ToArray()
+    End Function
+
+    Private Shared Sub TypeTable()
+        Dim r = Results()
+        For i = 0 To 9
+            TP.Type(tt(i + 1), r(i))
         Next
     End Sub
 
-    <Test>
-    Public Sub Lesson8TableOfSixAcceptsRightDigitsAndRefusesWrongOnes()
-        StartLesson(8)
-        Assert.That(MainForm.porta_cons.Text, Does.StartWith("Do the 6 times table within 50 seconds"))
+    <TestCase(8, "Do the 6 times table within 50 seconds")>
+    <TestCase(18, "")>
+    <TestCase(28, "")>
+    <TestCase(38, "")>
+    <TestCase(48, "Complete the skipped 8 times table within 75 seconds")>
+    <TestCase(58, "")>
+    Public Sub SpeedTableAcceptsARightRowAndRefusesAWrongDigit(lesson As Integer, instruction As String)
+        StartLesson(lesson)
+        Assert.That(MainForm.porta_cons.Text, Does.StartWith(instruction))
         Assert.That(MainForm.t_spieg.Text, [Is].EqualTo(prep_testo.spieg_cal_vel))
+        Dim first = tt(1).Text
+        Dim right = Results()(0)
+        TP.Type(tt(1), right)
+        Assert.That(tt(1).Text, [Is].EqualTo(first & right))
+        Assert.That(tt(1).BackColor, [Is].EqualTo(Color.GreenYellow))
+        Dim second = tt(2).Text
+        Dim wrong = CStr((CInt(Results()(1)(0).ToString()) + 1) Mod 10)
+        TP.Type(tt(2), wrong)
+        Assert.That(tt(2).Text, [Is].EqualTo(second))
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(CInt(MainForm.punti.Text), [Is].LessThan(100))
+    End Sub
+
+    <Test>
+    Public Sub ScreenKeypadTypesTheDigitItShows()
+        StartLesson(8)
+        ' The keypad's keys are ct(1) to ct(10), the digits 0 to 9: 6 x 1 = 6.
+        TP.Click(ct(7))
+        Assert.That(tt(1).Text, [Is].EqualTo("6x1=6"))
+    End Sub
+
+    <Test>
+    Public Sub TimeRunningOutIsAnErrorAndTheTableStartsAgain()
+        StartLesson(8)
+        TP.Type(tt(1), "6")
+        GetType(attiva).GetField("avvio_vel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Now.AddSeconds(-51))
+        TP.Tick(MainForm.timer)
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("95"))
         Assert.That(tt(1).Text, [Is].EqualTo("6x1="))
         TP.Type(tt(1), "6")
         Assert.That(tt(1).Text, [Is].EqualTo("6x1=6"))
-        TP.Type(tt(2), "3")
-        Assert.That(tt(2).Text, [Is].EqualTo("6x2="))
-        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+    End Sub
+
+    <Test>
+    Public Sub AFinishedTableWaitsForContinueThenShowsTheNext()
+        StartLesson(8)
+        TypeTable()
+        Assert.That(MainForm.inizio.Text, [Is].EqualTo("Continue"))
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        MainForm.inizio.PerformClick()
+        Assert.That(ne, [Is].EqualTo(2))
+        Assert.That(MainForm.porta_cons.Text, [Is].EqualTo("Now try it in 40 seconds."))
+        Assert.That(tt(1).Text, [Is].EqualTo("6x1="))
+    End Sub
+
+    <Test>
+    Public Sub ExactMovesToTheNextItemForFivePoints()
+        StartLesson(8)
+        TP.Click(MainForm.esatto)
         Assert.That(MainForm.punti.Text, [Is].EqualTo("95"))
+        Assert.That(ne, [Is].EqualTo(2))
+        Assert.That(MainForm.porta_cons.Text, [Is].EqualTo("Now try it in 40 seconds."))
+    End Sub
+
+    <Test>
+    Public Sub CounterSkipsToTheNextExerciseForTwentyPoints()
+        StartLesson(8)
+        TP.Click(MainForm.conta_es)
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("80"))
+        Assert.That(esercx, [Is].EqualTo(2))
+        Assert.That(MainForm.porta_cons.Text, Does.StartWith("Do the 7 times table"))
+    End Sub
+
+    <Test>
+    Public Sub ReturnGoesBackToTheLessonScreen()
+        StartLesson(8)
+        MainForm.rit.PerformClick()
+        Assert.That(n_intervento, [Is].EqualTo(0))
+        Assert.That(ct(1).Text, [Is].EqualTo("Exercise"))
+        Assert.That(MainForm.inizio.Visible, [Is].False)
+    End Sub
+
+    <Test>
+    Public Sub TheScoreAtTheEndIsTheLessonsGrade()
+        If IO.File.Exists("voti.txt") Then IO.File.Delete("voti.txt")
+        StartLesson(8)
+        For items = 1 To 6
+            TypeTable()
+            If MainForm.inizio.Text = "End" Then Exit For
+            MainForm.inizio.PerformClick()
+        Next
+        Assert.That(MainForm.inizio.Text, [Is].EqualTo("End"))
+        Assert.That(IO.File.ReadAllLines("voti.txt")(7), [Is].EqualTo("100"))
     End Sub
 End Class

@@ -58,10 +58,11 @@ Public Class TestProgram
     End Sub
 
     ''' <summary>
-    ''' A click with the left button: pressed and let go.
+    ''' A click with the left button: pressed, clicked and let go.
     ''' </summary>
     Public Shared Sub Click(c As Control)
         MouseDown(c)
+        Raise(c, "OnClick", EventArgs.Empty)
         MouseUp(c)
     End Sub
 
