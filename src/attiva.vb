@@ -82,6 +82,14 @@ Module attiva
         End If
     End Sub
 
+    ''' <summary>
+    ''' Puts the cursor at the end of box t, so that the keys typed go to it.
+    ''' </summary>
+    Private Sub scrivi_in(ByVal t)
+        t.Focus()
+        t.SelectionStart = t.TextLength
+    End Sub
+
     ' Written by issue 6.
     Public Sub att_rendi_vis_im_timer_ok(ByVal p1, ByVal p2, ByVal p3)
         Throw New NotImplementedException("att_rendi_vis_im_timer_ok")
