@@ -128,11 +128,11 @@ Module GeneralHelpers
     End Sub
 
     ''' <summary>
-    ''' MainForm's Return button: from a lesson back to the lesson screen, from the other screens
-    ''' back to the menu.
+    ''' MainForm's Return button: from a lesson or its worksheets back to the lesson screen, from
+    ''' the other screens back to the menu.
     ''' </summary>
     Public Sub chiudi()
-        If n_intervento > 0 Then
+        If n_intervento > 0 Or n_intervento = -7 Then
             n_intervento = 0
         Else
             n_intervento = -1
