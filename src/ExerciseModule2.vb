@@ -96,10 +96,10 @@ Module ExerciseModule2
                 End If
 
             ' On later sub-steps the screen is not rebuilt. Only the tag check on tt(1) is armed
-            ' again, with its own expected word.
+            ' again, with the same expected word as sub-step 1.
             Case Is > 1
                 Dim testo2 As Object = "."
-                vecchie.att_scrivi_etich_mezzo_t("piccoli", variabili_public.tt(1), testo2, 7, False)
+                vecchie.att_scrivi_etich_mezzo_t(Choose(variabili_public.ne, "small", "red", "thin", "squares"), variabili_public.tt(1), testo2, 7, False)
         End Select
     End Sub
 

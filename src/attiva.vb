@@ -256,7 +256,7 @@ Module attiva
         If memorizza(, , , , , , , , , , , , , True) = "keydown" AndAlso memorizza(, , , , , , , , , , , , , , , True) <> Keys.Enter Then Return
         Dim n = 0
         For Each k In trascinabili
-            If dentro(k, lin_t(insieme)) Then n += 1
+            If pt(k).Visible AndAlso dentro(k, lin_t(insieme)) Then n += 1
         Next
         If n <> numero Then
             errore()
