@@ -154,6 +154,9 @@ Module ExerciseController8
         Dim p_t_i As Object = New Color(0) {Color.Transparent}
         Dim p_t_l As Object = New Color(0) {Color.White}
         p_l_trasp(p_t_a, p_t_b, p_t_e, p_t_c, p_t_d, p_t_f, p_t_g, p_t_h, p_t_i, p_t_l)
+        ' lt(61), the lesson's description, shows only while a square is held, as esercizio01
+        ' does; hidden until then it no longer covers the Return button.
+        lt(61).Visible = False
 
         MainForm.porta_cons.Height = 220 * rsh
         ' Horizontal sizes scale by rs; heights, vertical positions and font sizes scale by rsh.

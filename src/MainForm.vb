@@ -188,7 +188,8 @@ Public Class MainForm
 
         If n_intervento = -2 Then
 
-            e.Graphics.DrawString(rtb.Text, rtb.Font, Brushes.Black, 0, 0)
+            ' Wrapped within the margins: the goals' paragraphs are wider than the page.
+            e.Graphics.DrawString(rtb.Text, rtb.Font, Brushes.Black, e.MarginBounds)
         End If
     End Sub
 

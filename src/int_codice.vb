@@ -20,7 +20,9 @@ Module int_codice
 
         Select Case sotto_es
             Case 1
-                If b = "c" And a = 2 Then
+                ' On the button's release: the instructions' Return is ct(2) too, and acts on its
+                ' release, so this click's mouse-up would otherwise lead straight back here.
+                If b = "c" And a = 2 And dd = "mouseup" Then
                     n_intervento = -6
                     Call GeneralHelpers.scarica_tutto()
                     Call entrata.comincia()
@@ -404,7 +406,7 @@ Module int_codice
         h = {70, 100}
         lv = {30, 30}
         i6 = {729, 699}
-        t = {569, 700}
+        t = {569, 530}
         i = {Color.LightGray}
         lh = {"Close", "Instructions"}
         Call prep_cb.p_c(lv, h, lh, i6, t, i, s)

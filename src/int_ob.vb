@@ -126,6 +126,15 @@ Module int_ob
         MainForm.rit.Text = "Return"
         MainForm.rit.Visible = True
         MainForm.rit.Enabled = True
+        ' The print button above Return: PrintDocument1 draws rtb while n_intervento is -2.
+        MainForm.c.Font = MainForm.rit.Font
+        MainForm.c.Width = 80 * rs
+        MainForm.c.Height = 28 * rsh
+        MainForm.c.Left = 720 * rs
+        MainForm.c.Top = 535 * rsh
+        MainForm.c.Text = "Print"
+        MainForm.c.Visible = True
+        MainForm.c.Enabled = True
     End Sub
     Public Sub ritorno_int()
         ritorno()

@@ -11,10 +11,11 @@ Module int_schede
 
                     Case 1
 
-                        ' A mouse-up on control "c" with index 2 goes to the next sheet and with
-                        ' index 1 to the previous one; any other event is ignored.
-                        If t1 = "c" And t2 = "mouseup" And t3 = 2 Then pag_succ(True)
-                        If t1 = "c" And t2 = "mouseup" And t3 = 1 Then pag_succ(False)
+                        ' A mouse-down on control "c" with index 2 goes to the next sheet and with
+                        ' index 1 to the previous one; any other event is ignored (the mouse-up of
+                        ' the Cards button, ct(2) too, that opened this screen among them).
+                        If t1 = "c" And t2 = "mousedown" And t3 = 2 Then pag_succ(True)
+                        If t1 = "c" And t2 = "mousedown" And t3 = 1 Then pag_succ(False)
 
                 End Select
         End Select
@@ -149,10 +150,17 @@ Module int_schede
         MainForm.c.Width = 215 * rs
         MainForm.c.Height = 30 * rsh
         MainForm.c.Font = New Font("arial", 12 * rsh, FontStyle.Bold)
-        MainForm.c.Text = "press"
+        MainForm.c.Text = "Print"
         MainForm.c.Visible = True
         MainForm.c.Enabled = True
         MainForm.c.BringToFront()
+        ' The print preview of the same sheet, under the print button.
+        MainForm.anteprima.Bounds = New Rectangle(580 * rs, 515 * rsh, 215 * rs, 30 * rsh)
+        MainForm.anteprima.Font = MainForm.c.Font
+        MainForm.anteprima.Text = "Print preview"
+        MainForm.anteprima.Visible = True
+        MainForm.anteprima.Enabled = True
+        MainForm.anteprima.BringToFront()
 
 
         ft = {New Font("arial", 18 * rsh, FontStyle.Bold)}
