@@ -180,6 +180,7 @@ Public Class SideScreenTests
             End Using
         End Try
         MainForm.rit.PerformClick()
-        Assert.That(n_intervento, [Is].EqualTo(-1))
+        Assert.That(n_intervento, [Is].EqualTo(0))
+        Assert.That(lt(1).Text, [Is].EqualTo("Exercise No. 2"))
     End Sub
 End Class
