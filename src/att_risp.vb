@@ -1,12 +1,65 @@
 Module att_risp
-    ' Written by issue 5.
-    Public Sub att_risposta_c(ByVal p1, ByVal p2)
-        Throw New NotImplementedException("att_risposta_c")
+    ' The buttons being answered: the first slot of ct they take and how many; the right ones, by
+    ' position from 1; the positions already closed; the right ones still missing; and the size of
+    ' the groups the buttons come in (a right answer closes its group). The first call, on the
+    ' screen just drawn, registers them; the later calls check the clicks against them.
+    Private primo_risp, quanti_risp, mancanti_risp, gruppo_risp As Integer
+    Private giuste_risp As New List(Of Integer)
+    Private chiusi_risp As New List(Of Integer)
+
+    ''' <summary>
+    ''' One right button among those placed last (p_c_6, p_c): giusta is its position from 1. With
+    ''' gruppo the right click closes all the buttons.
+    ''' </summary>
+    Public Sub att_risposta_c(ByVal giusta, ByVal gruppo)
+        att_risposte_c(New Integer() {giusta}, gruppo)
     End Sub
 
-    ' Written by issue 5.
-    Public Sub att_risposte_c(ByVal p1, ByVal p2)
-        Throw New NotImplementedException("att_risposte_c")
+    ''' <summary>
+    ''' Several right buttons among those placed last: giuste are their positions from 1. Each right
+    ''' click turns its button green; a wrong one is an error. With a_gruppi the buttons come in
+    ''' equal groups, one right answer each (Yes/No pairs, Certain/Possible/Impossible rows), and a
+    ''' right click closes its group. When all are found the item is right.
+    ''' </summary>
+    Public Sub att_risposte_c(ByVal giuste, ByVal a_gruppi)
+        Dim oggetto = memorizza(, , , , , , , , , , , True)
+        Dim azione = memorizza(, , , , , , , , , , , , , True)
+        If sotto_es = 1 Then
+            primo_risp = prep_cb.primo_c
+            quanti_risp = prep_cb.quanti_c
+            giuste_risp.Clear()
+            For Each g In giuste
+                giuste_risp.Add(g)
+            Next
+            chiusi_risp.Clear()
+            mancanti_risp = giuste_risp.Count
+            gruppo_risp = 1
+            If a_gruppi Then gruppo_risp = Math.Max(1, quanti_risp \ giuste_risp.Count)
+            sotto_es = 2
+            Return
+        End If
+        If sotto_es = 3 Then
+            If oggetto = "inizio" Then fine()
+            Return
+        End If
+        If oggetto <> "c" Or azione <> "mousedown" Then Return
+        Dim k As Integer = memorizza(, , , , , , , , True) - primo_risp + 1
+        If k < 1 Or k > quanti_risp Or chiusi_risp.Contains(k) Then Return
+        If Not giuste_risp.Contains(k) Then
+            errore()
+            Return
+        End If
+        ct(primo_risp + k - 1).BackColor = Color.GreenYellow
+        Dim inizio_gruppo = ((k - 1) \ gruppo_risp) * gruppo_risp + 1
+        For j = inizio_gruppo To Math.Min(inizio_gruppo + gruppo_risp - 1, quanti_risp)
+            chiusi_risp.Add(j)
+            ct(primo_risp + j - 1).Enabled = False
+        Next
+        mancanti_risp -= 1
+        If mancanti_risp = 0 Then
+            esatto()
+            p_inizio(3, True)
+        End If
     End Sub
 
     ' Written by issue 6.

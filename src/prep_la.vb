@@ -61,13 +61,24 @@ Module prep_la
         Next
     End Sub
 
-    ' Written by issue 5.
-    Public Sub p_l1_11(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7, ByVal p8, ByVal p9, ByVal p10)
-        Throw New NotImplementedException("p_l1_11")
+    ''' <summary>
+    ''' Places one label of l1_t for each text: the fonts, alignment and border as in p_l, then
+    ''' the colours of the text and of the background.
+    ''' </summary>
+    Public Sub p_l1_11(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal caratteri,
+                       ByVal allinea, ByVal bordo, ByVal colori, ByVal sfondi)
+        For i = 0 To quanti(testi, x, y) - 1
+            scrivi_etichetta(l1_t(prossimo("l1_t")), i, alt, larg, testi, x, y, caratteri, allinea, bordo, sfondi, colori)
+        Next
     End Sub
 
-    ' Written by issue 5.
-    Public Sub p_l2_7(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7)
-        Throw New NotImplementedException("p_l2_7")
+    ''' <summary>
+    ''' Places one label of l2_t for each text, centred in a line border, in black Arial bold of
+    ''' car points on the background sfondi.
+    ''' </summary>
+    Public Sub p_l2_7(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal testi, ByVal car, ByVal sfondi)
+        For i = 0 To quanti(testi, x, y) - 1
+            scrivi_etichetta(l2_t(prossimo("l2_t")), i, alt, larg, testi, x, y, New Font("arial", car * rsh, FontStyle.Bold), 2, 1, sfondi, Color.Black)
+        Next
     End Sub
 End Module

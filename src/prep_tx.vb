@@ -30,14 +30,21 @@ Module prep_tx
         Next
     End Sub
 
-    ' Written by issue 5.
-    Public Sub p_t_7(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7)
-        Throw New NotImplementedException("p_t_7")
+    ''' <summary>
+    ''' Places one box of tt for each text, on the background sfondi, in black Arial bold of car
+    ''' points.
+    ''' </summary>
+    Public Sub p_t_7(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal testi, ByVal car, ByVal sfondi)
+        p_t(alt, larg, testi, x, y, sfondi, Color.Black, New Font("arial", car * rsh, FontStyle.Bold))
     End Sub
 
-    ' Written by issue 5.
-    Public Sub p_t4(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7, ByVal p8)
-        Throw New NotImplementedException("p_t4")
+    ''' <summary>
+    ''' Places one card of t4_t for each text, with p_t's arguments.
+    ''' </summary>
+    Public Sub p_t4(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal sfondi, ByVal colori, ByVal caratteri)
+        For i = 0 To quanti(testi, x, y) - 1
+            scrivi_casella(t4_t(prossimo("t4_t")), i, alt, larg, testi, x, y, sfondi, colori, caratteri)
+        Next
     End Sub
 
     ' Written by issue 6.
