@@ -75,7 +75,7 @@ Module attiva_scrivi
         scritto_tab = ""
         invio_tab = invio
         sotto_es = 2
-        scatole(numeri(0)).Focus()
+        metti_fuoco(scatole(numeri(0)))
     End Sub
 
     ''' <summary>
@@ -93,7 +93,7 @@ Module attiva_scrivi
         Dim casella = scatole_tab(numeri_tab(n_tab))
         ' A key typed in another box goes back to the box being filled.
         If memorizza(, , , , , , , , True) <> numeri_tab(n_tab) Then
-            casella.Focus()
+            metti_fuoco(casella)
             Return
         End If
         Dim codice = memorizza(, , , , , , , , , , , , , , , , , True)
@@ -128,8 +128,16 @@ Module attiva_scrivi
             esatto()
             p_inizio(3, True)
         Else
-            scatole_tab(numeri_tab(n_tab)).Focus()
+            metti_fuoco(scatole_tab(numeri_tab(n_tab)))
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Gives box c the keys, with the caret after its text rather than the text selected.
+    ''' </summary>
+    Private Sub metti_fuoco(ByVal c)
+        c.Focus()
+        c.Select(Len(c.Text), 0)
     End Sub
 
     ' Written by issue 6.
