@@ -165,6 +165,8 @@ Module GeneralHelpers
     Public Sub fine()
         If MainForm.inizio.Text = "End" Then Return
         If MainForm.inizio.Text = "Proceed" Then
+            ' A new exercise is built on a clear screen, from the first slot of each array.
+            scarica_es()
             esercx = esercx + 1
             ne = 1
         Else
@@ -232,11 +234,18 @@ Module GeneralHelpers
         Return n + 1
     End Function
 
+    ''' <summary>
+    ''' The lefts of the grid of calc2_posy: the same as calc_posx gives.
+    ''' </summary>
     Public Function calc2_posx(ByVal inizio, ByVal passo, ByVal righe, ByVal colonne) As Object
-        Throw New NotImplementedException("calc2_posx")
+        Return calc_posx(inizio, passo, righe, colonne)
     End Function
 
+    ''' <summary>
+    ''' The tops of a grid built upwards, as a tower of bricks: the first row at inizio, each
+    ''' later row passo higher.
+    ''' </summary>
     Public Function calc2_posy(ByVal inizio, ByVal passo, ByVal righe, ByVal colonne) As Object
-        Throw New NotImplementedException("calc2_posy")
+        Return calc_posy(inizio, -passo, righe, colonne)
     End Function
 End Module

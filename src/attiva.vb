@@ -90,9 +90,78 @@ Module attiva
         t.SelectionStart = t.TextLength
     End Sub
 
-    ' Written by issue 6.
-    Public Sub att_rendi_vis_im_timer_ok(ByVal p1, ByVal p2, ByVal p3)
-        Throw New NotImplementedException("att_rendi_vis_im_timer_ok")
+    ' att_rendi_vis_im_timer_ok: the picture of one brick, the slot in pt of the tower's top as
+    ' drawn and as the last click asked for.
+    Private mattone As Image
+    Private cima_vista, cima_chiesta As Integer
+
+    ''' <summary>
+    ''' A tower built and lowered with the mouse: the places primo to ultimo of pt, from the
+    ''' bottom, placed by p_im2_6_bis (empty where no brick is drawn). A click on an empty place
+    ''' asks for the tower up to it, a click on a brick for the tower below that brick; at each
+    ''' tick of the timer one brick is drawn or taken away until the tower is as asked. 'Enter'
+    ''' (the ok button holds the focus) or ok checks the tower: its top must be the place cima.
+    ''' </summary>
+    Public Sub att_rendi_vis_im_timer_ok(ByVal cima, ByVal primo, ByVal ultimo)
+        Dim oggetto = memorizza(, , , , , , , , , , , True)
+        Dim azione = memorizza(, , , , , , , , , , , , , True)
+        If sotto_es = 1 Then
+            ' The screen has just been drawn: the tower is as p_im2_6_bis left it.
+            cima_vista = primo - 1
+            For k = primo To ultimo
+                If pt(k).Image IsNot Nothing Then
+                    cima_vista = k
+                    mattone = pt(k).Image
+                End If
+            Next
+            cima_chiesta = cima_vista
+            MainForm.timer.Enabled = True
+            MainForm.ok.Focus()
+            sotto_es = 2
+            Return
+        End If
+        If sotto_es = 3 Then
+            ' The tower is right: 'Continue', 'Proceed' or 'End' moves on.
+            If oggetto = "inizio" Then fine()
+            Return
+        End If
+        If oggetto = "timer" Then
+            If cima_vista <> cima_chiesta Then passo_torre()
+            Return
+        End If
+        If oggetto = "pt" And azione = "mousedown" Then
+            Dim k = memorizza(, , , , , , , , True)
+            If k >= primo And k <= ultimo Then
+                If pt(k).Image Is Nothing Then cima_chiesta = k Else cima_chiesta = k - 1
+            End If
+            MainForm.ok.Focus()
+            Return
+        End If
+        If oggetto <> "ok" Then Return
+        If azione = "keydown" AndAlso memorizza(, , , , , , , , , , , , , , , True) <> Keys.Enter Then Return
+        ' The tower is drawn at once as the clicks asked, then checked.
+        While cima_vista <> cima_chiesta
+            passo_torre()
+        End While
+        If cima_vista = cima Then
+            MainForm.timer.Enabled = False
+            esatto()
+            p_inizio(3, True)
+        Else
+            errore()
+            MainForm.ok.Focus()
+        End If
+    End Sub
+
+    ' One brick more or less on the tower of att_rendi_vis_im_timer_ok, towards the one asked for.
+    Private Sub passo_torre()
+        If cima_vista < cima_chiesta Then
+            cima_vista = cima_vista + 1
+            pt(cima_vista).Image = mattone
+        Else
+            pt(cima_vista).Image = Nothing
+            cima_vista = cima_vista - 1
+        End If
     End Sub
 
     ' Written by issue 7.

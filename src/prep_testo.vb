@@ -39,8 +39,8 @@ Module prep_testo
         spieg_operaz = "Write the operation in the squares: the units under the units, the tens under the tens. " &
             "Start from the units column, on the right, and go left; write carries and exchanges in the small " &
             "squares. A wrong digit counts as an error. Press 'Enter' at the end."
-        spieg_rendi_vis_im_timer_ok = "Watch the pictures: some of them go away. Count how many are left and write " &
-            "the subtraction that tells it."
+        spieg_rendi_vis_im_timer_ok = "Click the empty place where the tower must end to add bricks up to it; click a " &
+            "brick to take it away with the bricks above it. Press 'Enter' when the tower is right."
         spieg_ri_vis2 = "Each square is the grade of a lesson: yellow above 95, orange from 86 to 95, light green " &
             "from 66 to 85, dark cyan from 31 to 65, red 30 or less. Hold the left button on a square to read " &
             "the lesson, the right button to see its number."

@@ -40,9 +40,31 @@ Module prep_tx
         Throw New NotImplementedException("p_t4")
     End Sub
 
-    ' Written by issue 6.
-    Public Sub p_t3_7(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7)
-        Throw New NotImplementedException("p_t3_7")
+    ' The boxes of t3_t report their keys once p_t3_7 has placed them.
+    Private t3_ascolta As Boolean
+
+    ''' <summary>
+    ''' Places one card of t3_t for each text, with p_t's first five arguments: sfondi are the
+    ''' backgrounds, grandezze the points of the bold Arial writing. A key typed in a card is
+    ''' recorded as "t3" and kept out of it: the check writes what is right.
+    ''' </summary>
+    Public Sub p_t3_7(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal sfondi, ByVal grandezze)
+        If Not t3_ascolta Then
+            For i = 1 To 20
+                AddHandler CType(t3_t(i), TextBox).KeyPress, AddressOf t3_KeyPress
+            Next
+            t3_ascolta = True
+        End If
+        For i = 0 To quanti(testi, x, y) - 1
+            scrivi_casella(t3_t(prossimo("t3_t")), i, alt, larg, testi, x, y, sfondi, Color.Black,
+                           New Font("arial", voce(grandezze, i) * rsh, FontStyle.Bold))
+        Next
+    End Sub
+
+    Private Sub t3_KeyPress(sender As Object, e As KeyPressEventArgs)
+        memorizza(True, , "t3", Array.IndexOf(t3_t, sender), , , , , , , , , "keypress", , , , AscW(e.KeyChar))
+        e.KeyChar = Chr(0)
+        ritorno()
     End Sub
 
     ' Written by issue 7.
