@@ -87,19 +87,152 @@ Module attiva
         Throw New NotImplementedException("att_rendi_vis_im_timer_ok")
     End Sub
 
-    ' Written by issue 7.
-    Public Sub att_operaz(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7, ByVal p8, ByVal p9)
-        Throw New NotImplementedException("att_operaz")
+    ''' <summary>
+    ''' A column operation written in the grid of prep_operaz.p_operaz, square by square: the
+    ''' entries of risposte in this order, entry i at column colonne(i) and row righe(i) of a grid
+    ''' griglia_col squares wide and griglia_righe high; the cursor shows the square. Reaching entry
+    ''' linee(k) shows line visibili + k + 1 of the grid (visibili are on from the start: the result
+    ''' line, the strokes of an exchange); reaching entry frasi_da(k) puts frasi(k) in the bar. A
+    ''' wrong character is an error and is not written; 'Enter' ends the operation, and before the
+    ''' last entry it is an error. The values of the first call serve the later ones.
+    ''' </summary>
+    Public Sub att_operaz(ByVal risposte, ByVal colonne, ByVal righe, ByVal linee, ByVal frasi, ByVal frasi_da,
+                          ByVal griglia_col, ByVal griglia_righe, ByVal visibili)
+        scrivi_operaz(risposte, colonne, righe, linee, frasi, frasi_da, griglia_col, griglia_righe, visibili, True)
     End Sub
 
-    ' Written by issue 7.
+    ''' <summary>
+    ''' att_operaz with the second check: every character is written where the cursor is (the
+    ''' backspace takes the last one back), and the whole operation is checked at 'Enter': the
+    ''' wrong squares are an error and are emptied from the first of them, where the cursor goes.
+    ''' </summary>
+    Public Sub att_operaz_2(ByVal risposte, ByVal colonne, ByVal righe, ByVal linee, ByVal frasi, ByVal frasi_da,
+                            ByVal griglia_col, ByVal griglia_righe, ByVal visibili)
+        scrivi_operaz(risposte, colonne, righe, linee, frasi, frasi_da, griglia_col, griglia_righe, visibili, False)
+    End Sub
+
+    ' att_operaz: the entries and where they go, the lines and sentences on the way, the grid's
+    ' size, the entry the cursor is on and whether each character is checked at once.
+    Private op_risposte, op_colonne, op_righe, op_linee, op_frasi, op_frasi_da As Object
+    Private op_larghezza, op_altezza, op_visibili, op_passo As Integer
+    Private op_subito As Boolean
+
+    Private Function op_cella(ByVal i) As Object
+        Return op_t((op_righe(i) - 1) * op_larghezza + op_colonne(i))
+    End Function
+
+    Private Sub scrivi_operaz(ByVal risposte, ByVal colonne, ByVal righe, ByVal linee, ByVal frasi, ByVal frasi_da,
+                              ByVal griglia_col, ByVal griglia_righe, ByVal visibili, ByVal subito)
+        Dim oggetto = memorizza(, , , , , , , , , , , True)
+        Dim azione = memorizza(, , , , , , , , , , , , , True)
+
+        If sotto_es = 1 Then
+            op_risposte = risposte
+            op_colonne = colonne
+            op_righe = righe
+            op_linee = linee
+            op_frasi = frasi
+            op_frasi_da = frasi_da
+            op_larghezza = griglia_col
+            op_altezza = griglia_righe
+            op_visibili = visibili
+            op_subito = subito
+            op_passo = 0
+            ' The keys come from the box t, out of sight on the left.
+            MainForm.t.Left = -200 * rs
+            MainForm.t.Visible = True
+            MainForm.t.Focus()
+            op_arriva()
+            sotto_es = 2
+            Return
+        End If
+
+        If sotto_es = 3 Then
+            If oggetto = "inizio" Then fine()
+            Return
+        End If
+
+        If oggetto <> "t" Or azione <> "keypress" Then Return
+        Dim codice = memorizza(, , , , , , , , , , , , , , , , , True)
+        If codice = 13 Then
+            If op_passo <= UBound(op_risposte) Then
+                errore()
+                Return
+            End If
+            For i = 0 To UBound(op_risposte)
+                If op_cella(i).Text <> op_risposte(i) Then
+                    errore()
+                    For j = UBound(op_risposte) To i Step -1
+                        op_cella(j).Text = ""
+                    Next
+                    op_passo = i
+                    op_arriva()
+                    Return
+                End If
+            Next
+            MainForm.curs.Visible = False
+            esatto()
+            p_inizio(3, True)
+            Return
+        End If
+        If codice = 8 Then
+            If Not op_subito And op_passo > 0 Then
+                op_passo -= 1
+                op_cella(op_passo).Text = ""
+                op_arriva()
+            End If
+            Return
+        End If
+        If op_passo > UBound(op_risposte) Then Return
+        Dim carattere As String = ChrW(codice)
+        If op_subito And carattere <> op_risposte(op_passo) Then
+            errore()
+            Return
+        End If
+        op_cella(op_passo).Text = carattere
+        op_passo += 1
+        op_arriva()
+    End Sub
+
+    ' The cursor moves to entry op_passo (it goes once the last is written); the lines and the
+    ' sentences that wait for this entry are shown.
+    Private Sub op_arriva()
+        If op_passo <= UBound(op_risposte) AndAlso op_righe(op_passo) <= op_altezza Then
+            Dim q = op_cella(op_passo)
+            MainForm.curs.SetBounds(q.Left, q.Top + q.Height - 2, q.Width, 6 * rsh)
+            MainForm.curs.BackColor = Color.Blue
+            MainForm.curs.Visible = True
+            MainForm.curs.BringToFront()
+        Else
+            MainForm.curs.Visible = False
+        End If
+        For k = 0 To UBound(op_linee)
+            If op_linee(k) = op_passo Then
+                ' The first line still hidden from line visibili + k + 1 on.
+                Dim l = op_visibili + k + 1
+                While l <= n_linee AndAlso lin_t(l).Visible
+                    l += 1
+                End While
+                If l <= n_linee Then lin_t(l).Visible = True
+            End If
+        Next
+        For k = 0 To UBound(op_frasi_da)
+            If op_frasi_da(k) = op_passo And k <= UBound(op_frasi) Then
+                If CStr(op_frasi(k)) <> "" Then p_cons1(op_frasi(k))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A step with nothing to answer (the problem to read, the end of a problem): the first call
+    ''' offers 'Continue' or 'Proceed', and that button moves on.
+    ''' </summary>
     Public Sub att_niente()
-        Throw New NotImplementedException("att_niente")
-    End Sub
-
-    ' Written by issue 8.
-    Public Sub att_operaz_2(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7, ByVal p8, ByVal p9)
-        Throw New NotImplementedException("att_operaz_2")
+        If sotto_es = 1 Then
+            p_inizio(2, False)
+        ElseIf memorizza(, , , , , , , , , , , True) = "inizio" Then
+            fine()
+        End If
     End Sub
 
     ' Written by issue 9.

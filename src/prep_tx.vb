@@ -45,9 +45,36 @@ Module prep_tx
         Throw New NotImplementedException("p_t3_7")
     End Sub
 
-    ' Written by issue 7.
-    Public Sub p_t2_7(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7)
-        Throw New NotImplementedException("p_t2_7")
+    ''' <summary>
+    ''' Places one box of t2_t for each text, after those already placed: larg wide and alt high
+    ''' (width first), at (x, y), on its background, in a font of car points. An empty box is the
+    ''' card where the operation is written; the others are its captions. A typed key is recorded
+    ''' as "t2" and kept out of the box: the check writes it.
+    ''' </summary>
+    Public Sub p_t2_7(ByVal larg, ByVal alt, ByVal x, ByVal y, ByVal sfondi, ByVal testi, ByVal car)
+        If Not t2_agganciati Then
+            For i = 1 To UBound(t2_t)
+                AddHandler CType(t2_t(i), TextBox).KeyPress, AddressOf t2_KeyPress
+            Next
+            t2_agganciati = True
+        End If
+        For i = 0 To quanti(testi, x, y) - 1
+            Dim t = t2_t(prossimo("t2_t"))
+            disponi(t, alt, larg, x, y, i)
+            t.Text = voce(testi, i)
+            t.ReadOnly = True
+            t.BackColor = voce(sfondi, i)
+            t.ForeColor = Color.Black
+            t.Font = New Font("arial", car * rsh, FontStyle.Bold)
+        Next
+    End Sub
+
+    Private t2_agganciati As Boolean
+
+    Private Sub t2_KeyPress(sender As Object, e As KeyPressEventArgs)
+        memorizza(True, , "t2", Array.IndexOf(t2_t, sender), , , , , , , , , "keypress", , , , AscW(e.KeyChar))
+        e.KeyChar = Chr(0)
+        ritorno()
     End Sub
 
     ' Written by issue 10.
