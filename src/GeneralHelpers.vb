@@ -167,6 +167,8 @@ Module GeneralHelpers
         If MainForm.inizio.Text = "Proceed" Then
             esercx = esercx + 1
             ne = 1
+            ' The next exercise is built on an empty screen, from the first slot of each array.
+            scarica_es()
         Else
             ne = ne + 1
         End If
