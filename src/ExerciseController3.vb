@@ -169,10 +169,10 @@ Module ExerciseController3
                                 Dim testo1 As String = "Complete the card with the first answer."
                                 Dim testo2 As String = "Complete the answer by typing the appropriate characters. Every typing error is recorded. At the end, press 'Enter'."
                                 p_cons3(testo1, testo2, 1)
-                                att_scrivi_etich_mezzo_t("20", tt(1), "cards.", 2, True)
+                                att_scrivi_etich_mezzo_t("20", tt(1), " cards.", 2, True)
                         End Select
                     Case Is > 1
-                        att_scrivi_etich_mezzo_t("20", tt(1), "cards.", 2, True)
+                        att_scrivi_etich_mezzo_t("20", tt(1), " cards.", 2, True)
                 End Select
 
             Case Is = 5
@@ -183,10 +183,10 @@ Module ExerciseController3
                                 Dim testo1 As String = "Complete the card with the second answer."
                                 Dim testo2 As String = "Complete the answer by typing the appropriate characters. Every typing error is recorded. At the end, press 'Enter'."
                                 p_cons3(testo1, testo2, 1)
-                                att_scrivi_etich_mezzo_t("30", tt(2), "cards.", 2, True)
+                                att_scrivi_etich_mezzo_t("30", tt(2), " cards.", 2, True)
                         End Select
                     Case Is > 1
-                        att_scrivi_etich_mezzo_t("30", tt(2), "cards.", 2, True)
+                        att_scrivi_etich_mezzo_t("30", tt(2), " cards.", 2, True)
                 End Select
 
             Case Is = 6

@@ -101,10 +101,10 @@ Module ExerciseRunner8
                             p_cons3("Complete the card with the answer.", spieg_scrivi_etich_mezzo_t, 1)
                             ' "41" must be written into the answer sentence tt(4), and "birds." is
                             ' the text that follows the gap.
-                            att_scrivi_etich_mezzo_t("41", tt(4), "birds.", 2, False)
+                            att_scrivi_etich_mezzo_t("41", tt(4), " birds.", 2, False)
                         End If
                     Case > 1
-                        att_scrivi_etich_mezzo_t("41", tt(4), "birds.", 2, False)
+                        att_scrivi_etich_mezzo_t("41", tt(4), " birds.", 2, False)
                 End Select
             Case 6
                 Select Case sotto_es

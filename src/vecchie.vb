@@ -3,8 +3,8 @@ Module vecchie
     Private prima_mezzo, scritto_mezzo As String
 
     ''' <summary>
-    ''' Completes the answer card carta (a box of tt), whose sentence holds punti dots where
-    ''' risposta goes and then coda: the keys typed in the card take the place of the dots, each
+    ''' Completes the answer card carta (a box of tt), whose sentence holds dots where risposta
+    ''' goes: the keys typed in the card take the place of the punti dots, before coda, and each
     ''' one that does not follow risposta is an error and is not written; 'Enter' with risposta
     ''' complete ends it, before that it is an error. scorri says whether the bar then adds how to
     ''' go on (p_inizio).
@@ -13,7 +13,7 @@ Module vecchie
         Dim oggetto = memorizza(, , , , , , , , , , , True)
 
         If sotto_es = 1 Then
-            Dim dove = InStr(carta.Text, New String("."c, punti))
+            Dim dove = InStr(carta.Text, "..")
             prima_mezzo = If(dove > 0, Left(carta.Text, dove - 1), carta.Text)
             scritto_mezzo = ""
             carta.Focus()
@@ -44,7 +44,7 @@ Module vecchie
                 Return
             End If
             scritto_mezzo = scritto_mezzo & ChrW(codice)
-            carta.Text = prima_mezzo & scritto_mezzo & coda
+            carta.Text = prima_mezzo & scritto_mezzo & New String("."c, Math.Max(punti - Len(scritto_mezzo), 0)) & coda
         End If
     End Sub
 
