@@ -165,8 +165,6 @@ Module GeneralHelpers
     Public Sub fine()
         If MainForm.inizio.Text = "End" Then Return
         If MainForm.inizio.Text = "Proceed" Then
-            ' A new exercise is built on a clear screen, from the first slot of each array.
-            scarica_es()
             esercx = esercx + 1
             ne = 1
             ' The next exercise is built on an empty screen, from the first slot of each array.
