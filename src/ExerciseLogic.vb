@@ -21,7 +21,6 @@ Module ExerciseLogic
                         ' The layout is built only when memorizza returns "inizio"; on any other
                         ' result this step makes no att_risposta_mult_im call at all.
                         If ind = "inizio" Then
-                            scarica_es()
                             Dim tx1, tx2, x, y As Object
                             tx1 = "Luca is placing the logic blocks " &
                                     "in the top boxes according to a certain " &
@@ -165,7 +164,6 @@ Module ExerciseLogic
                         Dim ind As Object
                         ind = GeneralHelpers.memorizza(, , , , , , , , , , , True)
                         If ind = "inizio" Then
-                            scarica_es()
                             Dim tx1, tx2, x, y As Object
                             tx1 = "Luca is placing the logic blocks " &
                                     "in the boxes according to a certain " &
@@ -270,7 +268,6 @@ Module ExerciseLogic
                         Dim ind As Object
                         ind = GeneralHelpers.memorizza(, , , , , , , , , , , True)
                         If ind = "inizio" Then
-                            scarica_es()
                             Dim tx1, tx2, x, y As Object
                             tx1 = "Find the rule in this sequence of blocks and complete the boxes. " &
                                     "Attention! This time the rule is no longer based on size but on…"
@@ -372,7 +369,6 @@ Module ExerciseLogic
                         Dim ind As Object
                         ind = GeneralHelpers.memorizza(, , , , , , , , , , , True)
                         If ind = "inizio" Then
-                            scarica_es()
                             Dim tx1, tx2, x, y As Object
                             tx1 = "Find the rule in this sequence of blocks and complete the boxes."
                             tx2 = ""
@@ -477,7 +473,6 @@ Module ExerciseLogic
                         ind2 = GeneralHelpers.memorizza(, , , , , , , , , , , , , True)
                         ' The table is built only when ind1 is "inizio".
                         If ind1 = "inizio" Then
-                            scarica_es()
                             Dim tx1, tx2 As Object
                             Dim dove_t, dim_t, col_t, col_sf_t, pos_col, pos_r, tx4, col_t_stamp As Object
                             '-------------------------testi
@@ -549,7 +544,6 @@ Module ExerciseLogic
                         ind1 = GeneralHelpers.memorizza(, , , , , , , , , , , True)
                         ind2 = GeneralHelpers.memorizza(, , , , , , , , , , , , , True)
                         If ind1 = "inizio" Then
-                            scarica_es()
                             Dim tx1, tx2 As Object
                             Dim dove_t, dim_t, col_t, col_sf_t, pos_col, pos_r, tx4, col_t_stamp As Object
                             '-------------------------testi
@@ -615,7 +609,6 @@ Module ExerciseLogic
                         ind1 = GeneralHelpers.memorizza(, , , , , , , , , , , True)
                         ind2 = GeneralHelpers.memorizza(, , , , , , , , , , , , , True)
                         If ind1 = "inizio" Then
-                            scarica_es()
                             Dim tx1, tx2 As Object
                             Dim dove_t, dim_t, col_t, col_sf_t, pos_col, pos_r, tx4, col_t_stamp As Object
                             '-------------------------testi
@@ -681,7 +674,6 @@ Module ExerciseLogic
                         ind1 = GeneralHelpers.memorizza(, , , , , , , , , , , True)
                         ind2 = GeneralHelpers.memorizza(, , , , , , , , , , , , , True)
                         If ind1 = "inizio" Then
-                            scarica_es()
                             Dim tx1, tx2 As Object
                             Dim dove_t, dim_t, col_t, col_sf_t, pos_col, pos_r, tx4, col_t_stamp As Object
                             '-------------------------testi

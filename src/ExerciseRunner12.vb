@@ -21,7 +21,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of large blocks inside the red boundary and the set of small blocks inside the black one.", 80, 16, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 290, 100, 100, 260, 260, 260, 260, Color.Red, Color.Black, 4)
                             p_nome_ins(30, 120, 310, 120, Color.LightCyan)
@@ -60,7 +59,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of thick blocks inside the red boundary and the set of thin blocks inside the black one.", 80, 16, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 290, 100, 100, 260, 260, 260, 260, Color.Red, Color.Black, 4)
                             p_nome_ins(30, 120, 310, 120, Color.LightCyan)
@@ -94,7 +92,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of large blocks inside the red boundary and the set of thick blocks inside the black one. If a block is both large and thick, where will you put it? (You must make sure it is inside both boundaries)", 80, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             ' From here on, every exercise uses this p_2elliss layout and hides
                             ' lin_t(1) and lin_t(2), whether or not its two sets share blocks.
@@ -133,7 +130,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of square blocks inside the red boundary and the set of triangular blocks inside the black one.", 90, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 190, 120, 120, 260, 260, 360, 360, Color.Red, Color.Black, 4)
                             lin_t(1).visible = False
@@ -170,7 +166,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of square blocks inside the red boundary and the set of small blocks inside the black one.", 90, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 190, 120, 120, 260, 260, 360, 360, Color.Red, Color.Black, 4)
                             lin_t(1).visible = False
@@ -206,7 +201,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of circular blocks inside the red boundary and the set of thick blocks inside the black one.", 90, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 190, 120, 120, 260, 260, 360, 360, Color.Red, Color.Black, 4)
                             lin_t(1).visible = False
@@ -244,7 +238,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of red blocks inside the red boundary and the set of blue blocks inside the black one.", 90, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 190, 120, 120, 260, 260, 360, 360, Color.Red, Color.Black, 4)
                             lin_t(1).visible = False
@@ -285,7 +278,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of triangular blocks inside the red boundary and the set of rectangular blocks inside the black one.", 90, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 190, 120, 120, 260, 260, 360, 360, Color.Red, Color.Black, 4)
                             lin_t(1).visible = False
@@ -321,7 +313,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of large blocks inside the red boundary and the set of red blocks inside the black one.", 90, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 190, 120, 120, 260, 260, 360, 360, Color.Red, Color.Black, 4)
                             lin_t(1).visible = False
@@ -358,7 +349,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of large blocks inside the red boundary and the set of small blocks inside the black one.", 90, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 190, 120, 120, 260, 260, 360, 360, Color.Red, Color.Black, 4)
                             lin_t(1).visible = False
@@ -394,7 +384,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of blue blocks inside the red boundary and the set of small blocks inside the black one.", 90, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 190, 120, 120, 260, 260, 360, 360, Color.Red, Color.Black, 4)
                             lin_t(1).visible = False
@@ -431,7 +420,6 @@ Module ExerciseRunner12
                         Dim stato = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
-                            scarica_es()
                             p_cons8("Form the set of thick blocks inside the red boundary and the set of yellow blocks inside the black one (attention! One set remains empty).", 90, 12, 12, 9, True, spieg_spost_im_ins1_ok, 3)
                             p_2elliss(10, 190, 120, 120, 260, 260, 360, 360, Color.Red, Color.Black, 4)
                             lin_t(1).visible = False

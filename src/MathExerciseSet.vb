@@ -312,7 +312,6 @@ Module MathExerciseSet
                         Dim n1 = memorizza(, , , , , , , , , , , True)
                         Dim n2 = memorizza(, , , , , , , , , , , , , True)
                         If n1 = "inizio" Then
-                            scarica_es()
                             Dim n3, n4
                             n3 = "In these sets the elements are not drawn, but there is a card indicating their number. Find out which number is missing and write it on the empty card."
                             n4 = spieg_scrivi
@@ -390,7 +389,6 @@ Module MathExerciseSet
                         Dim n1 = memorizza(, , , , , , , , , , , True)
                         Dim n2 = memorizza(, , , , , , , , , , , , , True)
                         If n1 = "inizio" Then
-                            scarica_es()
                             Dim n18 = "For each of these diagrams, write in the green card the operation needed to find the missing number, and then put the result in the yellow card."
                             Dim n23 = "Every typing error is recorded. Press 'Enter' after completing each card."
                             p_cons8(n18, 90, 12, 12, 6, True, n23, 1)
