@@ -161,4 +161,55 @@ Public Class SetsTests
         Assert.That(CType(pt(11), Control).Visible, [Is].False)
         Assert.That(CType(pt(19), Control).Visible, [Is].True)
     End Sub
+
+    <Test>
+    Public Sub Lesson5NamesTheSubsetOfTheBlocks()
+        StartLesson(5)
+        Assert.That(MainForm.porta_cons.Text, Does.StartWith("Subset B was formed from the set of yellow logic blocks"))
+        Assert.That({l1_t(1).Text, l1_t(2).Text}, [Is].EqualTo({"A", "B"}))
+        Assert.That(CType(pt(16), Control).Visible And Not CType(pt(17), Control).Visible, [Is].True)
+        TP.Type(tt(1), "t")
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("97"))
+        TP.Type(tt(1), "small" & ChrW(13))
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        Assert.That(tt(1).Text, [Is].EqualTo(" B is the subset of logical blocks small."))
+        Assert.That(MainForm.inizio.Text, [Is].EqualTo("Continue"))
+    End Sub
+
+    <Test>
+    Public Sub Lesson31PutsTheMissingNumberOfFlowersInTheCircle()
+        StartLesson(31)
+        Assert.That(MainForm.porta_cons.Text, Does.StartWith("Complete the diagram by placing in the red circle"))
+        Dim c = Centre(1)
+        For Each k In {9, 10, 11, 12}
+            Drag(k, c.X, c.Y)
+        Next
+        TP.KeyDown(MainForm.ok, Keys.Enter)
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("97"))
+        Drag(13, c.X, c.Y)
+        TP.KeyDown(MainForm.ok, Keys.Enter)
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        Assert.That(MainForm.inizio.Text, [Is].EqualTo("Continue"))
+    End Sub
+
+    <Test>
+    Public Sub Lesson33WritesTheDifferenceOfTwoSets()
+        StartLesson(33)
+        Assert.That(CType(lin_t(1), Control).Visible And CType(lin_t(2), Control).Visible, [Is].True)
+        TP.Type(tt(4), "5")
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("99"))
+        TP.Type(tt(4), "8-5=3" & ChrW(13))
+        TP.Type(tt(6), "3" & ChrW(13))
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        ' Exercise 2 draws its sets in elliss_t, as the grid takes lin_t, and its cards in tt.
+        TP.OpenLesson(33)
+        esercx = 2
+        MainForm.inizio.PerformClick()
+        Assert.That(CType(elliss_t(2), Control).Visible, [Is].True)
+        Assert.That({tt(1).Text, tt(2).Text}, [Is].EqualTo({"42", "46"}))
+        Assert.That(tt(4).Font.Size, [Is].EqualTo(12 * rsh).Within(0.01))
+    End Sub
 End Class
