@@ -102,28 +102,37 @@ Module attiva
         Throw New NotImplementedException("att_operaz_2")
     End Sub
 
-    ' att_ass_l2 and att_ass_im: the key of the table, the left card chosen (from 1, 0 none) and
-    ' which right items are joined.
+    ' att_ass_l2 and att_ass_im: the key of the table, the left card and the right item chosen
+    ' (from 1, 0 none) and which right items are joined.
     Private chiave_ass As Object
-    Private scelta_ass As Integer
+    Private scelta_sx, scelta_dx As Integer
     Private unite_ass() As Boolean
 
     ''' <summary>
-    ''' The cards of p_ass_vert_l2_12 joined in pairs: the child clicks a card on the left, then
-    ''' one on the right. chiave(i) is the place on the left (from 1) of the partner of right card
-    ''' i + 1; it is read when the table is drawn. A right pair moves the right card to its
-    ''' partner's row, in the partner's colour; a wrong pair is an error.
+    ''' The cards of p_ass_vert_l2_12 joined in pairs: the child clicks a card on one side, then
+    ''' its partner on the other. chiave(i) is the place on the left (from 1) of the partner of
+    ''' right card i + 1; it is read when the table is drawn. A right pair moves the right card to
+    ''' its partner's row, in the partner's colour; a wrong pair is an error.
     ''' </summary>
     Public Sub att_ass_l2(ByVal chiave)
         unisci(chiave, "l2", l2_t, True)
     End Sub
 
     ''' <summary>
-    ''' As att_ass_l2 for p_ass_vert_im_11: a picture, clicked after its card, goes into the gray
-    ''' space beside the card. scorri as p_inizio's.
+    ''' As att_ass_l2 for p_ass_vert_im_11: a picture joined to its card goes into the gray space
+    ''' beside the card. scorri as p_inizio's.
     ''' </summary>
     Public Sub att_ass_im(ByVal chiave, ByVal scorri)
         unisci(chiave, "pt", pt, scorri)
+    End Sub
+
+    ' Marks the card or picture chosen: red text on a card, a red ground behind a picture.
+    Private Sub evidenzia(ByVal c, ByVal si)
+        If TypeOf c Is PictureBox Then
+            c.BackColor = If(si, Color.Red, Color.Empty)
+        Else
+            c.ForeColor = If(si, Color.Red, Color.Black)
+        End If
     End Sub
 
     Private Sub unisci(ByVal chiave, ByVal nome_dx, ByVal carte_dx, ByVal scorri)
@@ -133,7 +142,8 @@ Module attiva
         If sotto_es = 1 Then
             ' The table has just been drawn: its key is kept for the clicks that follow.
             chiave_ass = chiave
-            scelta_ass = 0
+            scelta_sx = 0
+            scelta_dx = 0
             ReDim unite_ass(UBound(prep_ass.ass_dx))
             sotto_es = 2
             Return
@@ -146,32 +156,42 @@ Module attiva
         If azione <> "mousedown" Then Return
 
         Dim indice = memorizza(, , , , , , , , True)
-        Dim sx = Array.IndexOf(prep_ass.ass_sx, indice)
-        Dim dx = Array.IndexOf(prep_ass.ass_dx, indice)
-        If oggetto = "l2" And sx >= 0 Then
+        Dim sx = 0, dx = 0
+        If oggetto = "l2" Then sx = Array.IndexOf(prep_ass.ass_sx, indice) + 1
+        If oggetto = nome_dx Then dx = Array.IndexOf(prep_ass.ass_dx, indice) + 1
+        If sx > 0 Then
             ' A left card already joined cannot be chosen again.
             For r = 0 To UBound(unite_ass)
-                If unite_ass(r) And chiave_ass(r) = sx + 1 Then Return
+                If unite_ass(r) And chiave_ass(r) = sx Then Return
             Next
-            If scelta_ass > 0 Then l2_t(prep_ass.ass_sx(scelta_ass - 1)).ForeColor = Color.Black
-            scelta_ass = sx + 1
-            l2_t(indice).ForeColor = Color.Red
+            If scelta_sx > 0 Then evidenzia(l2_t(prep_ass.ass_sx(scelta_sx - 1)), False)
+            scelta_sx = sx
+        ElseIf dx > 0 Then
+            If unite_ass(dx - 1) Then Return
+            If scelta_dx > 0 Then evidenzia(carte_dx(prep_ass.ass_dx(scelta_dx - 1)), False)
+            scelta_dx = dx
+        Else
             Return
         End If
-        If oggetto <> nome_dx Or dx < 0 Or scelta_ass = 0 Then Return
-        If unite_ass(dx) Then Return
+        evidenzia(If(sx > 0, l2_t(indice), carte_dx(indice)), True)
+        If scelta_sx = 0 Or scelta_dx = 0 Then Return
 
-        Dim carta_sx = l2_t(prep_ass.ass_sx(scelta_ass - 1))
-        carta_sx.ForeColor = Color.Black
-        If chiave_ass(dx) <> scelta_ass Then
-            scelta_ass = 0
+        Dim carta_sx = l2_t(prep_ass.ass_sx(scelta_sx - 1))
+        Dim carta_dx = carte_dx(prep_ass.ass_dx(scelta_dx - 1))
+        evidenzia(carta_sx, False)
+        evidenzia(carta_dx, False)
+        Dim giusta = chiave_ass(scelta_dx - 1) = scelta_sx
+        Dim posto = scelta_sx - 1
+        If giusta Then unite_ass(scelta_dx - 1) = True
+        scelta_sx = 0
+        scelta_dx = 0
+        If Not giusta Then
             errore()
             Return
         End If
 
-        Dim carta_dx = carte_dx(indice)
         If nome_dx = "pt" Then
-            carta_dx.Bounds = l2_t(prep_ass.ass_posto(scelta_ass - 1)).Bounds
+            carta_dx.Bounds = l2_t(prep_ass.ass_posto(posto)).Bounds
         Else
             ' The right card that stands in the partner's row takes the place left free.
             For Each k In prep_ass.ass_dx
@@ -181,8 +201,6 @@ Module attiva
             carta_dx.BackColor = carta_sx.BackColor
         End If
         carta_dx.BringToFront()
-        unite_ass(dx) = True
-        scelta_ass = 0
         If Array.IndexOf(unite_ass, False) < 0 Then
             esatto()
             p_inizio(3, scorri)

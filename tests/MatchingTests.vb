@@ -80,14 +80,15 @@ Public Class MatchingTests
         Assert.That(MainForm.t_spieg.Text, [Is].EqualTo(prep_testo.spieg_ass_im))
         Dim pictures = Enumerable.Range(1, 5).Select(Function(i) CType(pt(i), PictureBox)).ToArray()
         Assert.That(pictures.All(Function(p) p.Visible And p.Left = 300 * rs))
-        ' The key {4, 1, 5, 3, 2}: the first pencil goes beside "4".
-        TestProgram.Click(Card("1"))
+        ' The key {4, 1, 5, 3, 2}: the first pencil goes beside "4". The explanation has the
+        ' picture clicked first.
         TestProgram.Click(pictures(0))
+        TestProgram.Click(Card("1"))
         AssertRefused("97")
         Dim places = {4, 1, 5, 3, 2}
         For i = 0 To 4
-            TestProgram.Click(Card(CStr(places(i))))
             TestProgram.Click(pictures(i))
+            TestProgram.Click(Card(CStr(places(i))))
         Next
         AssertAccepted("Proceed")
         Assert.That(pictures(0).Top, [Is].EqualTo(Card("4").Top))
@@ -160,5 +161,32 @@ Public Class MatchingTests
         AssertRefused("98")
         JoinAll({"1", "2", "3", "4", "5", "6", "7"}, {"millimeter", "centimeter", "decimeter", "meter", "decameter", "hectometer", "kilometer"})
         AssertAccepted("Proceed")
+    End Sub
+
+    <Test>
+    Public Sub AJoinedCardCannotBeChosenAgainAndALaterChoiceReplacesTheFirst()
+        StartLesson(20)
+        Join("decimeter =", "dm")
+        ' "decimeter =" and "dm" are taken: clicking them chooses nothing.
+        Join("decimeter =", "dm")
+        Assert.That(Card("dm").ForeColor, [Is].EqualTo(Color.Black))
+        ' "centimeter =" chosen after "meter =" takes its place.
+        TestProgram.Click(Card("meter ="))
+        Join("centimeter =", "cm")
+        Assert.That(MainForm.val.Text, [Is].Empty)
+        Assert.That(Card("cm").Top, [Is].EqualTo(Card("centimeter =").Top))
+        Join("meter =", "m")
+        AssertAccepted("Proceed")
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("100"))
+    End Sub
+
+    <Test>
+    Public Sub TheLastTableOfLesson52EndsTheLessonAndWritesItsGrade()
+        StartLesson(52, 8)
+        Join("1", "760")
+        AssertRefused("98")
+        JoinAll({"1", "2", "3", "4", "5"}, {"670", "760", "5070", "6007", "6700"})
+        AssertAccepted("End")
+        Assert.That(IO.File.ReadAllLines("voti.txt")(51), [Is].EqualTo("98"))
     End Sub
 End Class
