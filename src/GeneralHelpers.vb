@@ -167,6 +167,8 @@ Module GeneralHelpers
         If MainForm.inizio.Text = "Proceed" Then
             esercx = esercx + 1
             ne = 1
+            ' A new exercise starts on an empty screen; the items of one exercise share theirs.
+            scarica_es()
         Else
             ne = ne + 1
         End If
