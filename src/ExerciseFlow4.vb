@@ -30,9 +30,9 @@ Module ExerciseFlow4
 
                                 Dim x = {200, 100, 130}
 
-                                Dim ss = {1, 1, 1}
+                                Dim ss As Object = {1, 1, 1}
 
-                                Dim a = {250, 350, 230}
+                                Dim a As Object = {250, 350, 230}
 
                                 Dim fs = New Integer(0) {}
 
@@ -106,9 +106,9 @@ Module ExerciseFlow4
 
                                 Dim x = {200, 70, 100, 130}
 
-                                Dim ss = {1, 330, 1, 1}
+                                Dim ss As Object = {1, 330, 1, 1}
 
-                                Dim a = {90, 125, 190, 80}
+                                Dim a As Object = {90, 125, 190, 80}
 
                                 Dim fs = New Integer(0) {}
 
