@@ -113,7 +113,7 @@ Module ExerciseRunner2
                                 ite_dy = {"ones =", "tens =", "hundreds ="}
                                 ite_dx = {"10", "1", "100"}
                                 col1 = {Color.Yellow}
-                                col2 = {Color.Red}
+                                col2 = {Color.Magenta}
                                 p_ass_vert_l2_12(posx, posx1, posy, dist_orizz, dim_cliccabile, dx, w1, h, ite_dy, ite_dx, col1, col2)
                                 ' Entry i is the 1-based position in ite_dy of the partner of
                                 ' ite_dx(i). Here "10" goes with "tens =" (2), "1" with "ones ="
@@ -172,7 +172,7 @@ Module ExerciseRunner2
                         co1 = memorizza(, , , , , , , , , , , , , True)
                         Select Case co
                             Case "inizio"
-                                p_cons8("Associa ad ogni numero la relativa scomposizione.", 95, 18, 12, 4, True, "", 3)
+                                p_cons8("Match each number with its decomposition.", 95, 18, 12, 4, True, "", 3)
                                 Dim posx, posx1, posy, dist_orizz, dim_cliccabile, w1, h As New Object
                                 Dim dx, ite_dy, ite_dx, col1, col2 As New Object
                                 posx = 10

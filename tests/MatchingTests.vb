@@ -64,7 +64,7 @@ Public Class MatchingTests
         Assert.That(MainForm.t_spieg.Text, [Is].EqualTo(prep_testo.spieg_ass))
         Join("ones =", "10")
         AssertRefused("97")
-        Assert.That(Card("10").BackColor, [Is].EqualTo(Color.Red))
+        Assert.That(Card("10").BackColor, [Is].EqualTo(Color.Magenta))
         JoinAll({"tens =", "ones =", "hundreds ="}, {"10", "1", "100"})
         AssertAccepted("Continue")
         Assert.That(Card("10").Top, [Is].EqualTo(Card("tens =").Top))
