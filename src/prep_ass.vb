@@ -14,7 +14,15 @@ Module prep_ass
         l.AutoSize = False
         disponi(l, alt, larg, x, y, 0)
         l.Text = testo
-        l.Font = New Font("arial", car * rsh, FontStyle.Bold)
+        ' A text too long for its card is written smaller, on as many lines as the card holds.
+        Dim punti = car * rsh
+        Using g = l.CreateGraphics()
+            Do
+                l.Font = New Font("arial", punti, FontStyle.Bold)
+                If g.MeasureString(testo, l.Font, l.Width - 4).Height <= l.Height - 4 Or punti <= 6 Then Exit Do
+                punti = punti - 1
+            Loop
+        End Using
         l.TextAlign = ContentAlignment.MiddleCenter
         l.BorderStyle = BorderStyle.FixedSingle
         l.BackColor = sfondo
