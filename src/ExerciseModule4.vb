@@ -13,9 +13,9 @@ Module ExerciseModule4
                             Dim testo1, testo2
                             testo1 = "Put the result of the operations in the left column and then rewrite the operation in the right column, replacing the first two addends with their result, as in the example."
                             testo2 = "Every time you type an incorrect character, an error is recorded. This type of immediate error checking applies every time you have to complete a yellow card."
+                            scarica_es()
                             ' The last argument is 1 for the fill-in drills and 3 for the button
                             ' questions in this module.
-                            scarica_es()
                             prep_cons.p_cons8(testo1, 120, 18, 12, 1, True, testo2, 1)
                             Dim col1, col2, dx, dy, colo, st, alu, misu
                             col1 = Color.LightCyan
