@@ -75,7 +75,7 @@ Module attiva_scrivi
         scritto_tab = ""
         invio_tab = invio
         sotto_es = 2
-        metti_fuoco(scatole(numeri(0)))
+        metti_fuoco()
     End Sub
 
     ''' <summary>
@@ -93,7 +93,7 @@ Module attiva_scrivi
         Dim casella = scatole_tab(numeri_tab(n_tab))
         ' A key typed in another box goes back to the box being filled.
         If memorizza(, , , , , , , , True) <> numeri_tab(n_tab) Then
-            metti_fuoco(casella)
+            metti_fuoco()
             Return
         End If
         Dim codice = memorizza(, , , , , , , , , , , , , , , , , True)
@@ -112,6 +112,7 @@ Module attiva_scrivi
             End If
             scritto_tab = scritto_tab & atteso
             casella.Text = prima_tab(n_tab) & scritto_tab & dopo_tab(n_tab)
+            metti_fuoco()
             If scritto_tab = risposta And Not invio_tab Then prossima_casella()
         End If
     End Sub
@@ -128,16 +129,18 @@ Module attiva_scrivi
             esatto()
             p_inizio(3, True)
         Else
-            metti_fuoco(scatole_tab(numeri_tab(n_tab)))
+            metti_fuoco()
         End If
     End Sub
 
     ''' <summary>
-    ''' Gives box c the keys, with the caret after its text rather than the text selected.
+    ''' Gives the box being filled the keys, with the caret where the next key goes rather than
+    ''' its text selected.
     ''' </summary>
-    Private Sub metti_fuoco(ByVal c)
+    Private Sub metti_fuoco()
+        Dim c = scatole_tab(numeri_tab(n_tab))
         c.Focus()
-        c.Select(Len(c.Text), 0)
+        c.Select(Len(prima_tab(n_tab) & scritto_tab), 0)
     End Sub
 
     ' Written by issue 6.
