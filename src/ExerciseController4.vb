@@ -10,7 +10,6 @@ Module ExerciseController4
                         If u = "inizio" Then
                             Dim testo_c As Object = "Observe how many spade aces and heart aces there are, then shuffle and deal the cards face down by pressing the 'Enter' key."
                             Dim tx1_c As Object = ""
-                            scarica_es()
                             p_cons8(testo_c, 90, 14, 12, 6, True, tx1_c, 0)
                             Dim u1 As Object = New Integer() {82, 83, 84, 85}
                             ' The fourth and fifth arguments multiply to the number of card codes
@@ -82,7 +81,6 @@ Module ExerciseController4
                         If u = "inizio" Then
                             Dim testo_c As Object = "Observe the same cards as before and then shuffle them using the 'Enter' key."
                             Dim tx1_c As Object = ""
-                            scarica_es()
                             p_cons8(testo_c, 90, 14, 12, 6, True, tx1_c, 0)
                             Dim u1 As Object = New Integer() {82, 83, 84, 85}
                             p_carte(20, 300, 1.2, 4, 1, 120, 400, u1)
@@ -143,7 +141,6 @@ Module ExerciseController4
                         If u = "inizio" Then
                             Dim testo_c As Object = "Shuffle using the 'Enter' key."
                             Dim tx1_c As Object = ""
-                            scarica_es()
                             p_cons8(testo_c, 90, 14, 12, 6, True, tx1_c, 0)
                             Dim u1 As Object = New Integer() {82, 83, 84, 85}
                             p_carte(20, 300, 1.2, 4, 1, 120, 400, u1)
@@ -204,7 +201,6 @@ Module ExerciseController4
                         If u = "inizio" Then
                             Dim testo_c As Object = "Shuffle using the 'Enter' key."
                             Dim tx1_c As Object = ""
-                            scarica_es()
                             p_cons8(testo_c, 90, 14, 12, 6, True, tx1_c, 0)
                             Dim u1 As Object = New Integer() {82, 83, 84, 85}
                             p_carte(20, 300, 1.2, 4, 1, 120, 400, u1)
@@ -265,7 +261,6 @@ Module ExerciseController4
                         If u = "inizio" Then
                             Dim testo_c As Object = "Observe how many aces of hearts and aces of spades there are, then shuffle and deal the cards face down by pressing the 'Enter' key."
                             Dim tx1_c As Object = ""
-                            scarica_es()
                             p_cons8(testo_c, 90, 14, 12, 6, True, tx1_c, 0)
                             ' Eight cards: five copies of the first code and three of the second.
                             ' The expected answers in the next two steps rely on these counts, so
@@ -361,7 +356,6 @@ Module ExerciseController4
                         If u = "inizio" Then
                             Dim testo_c As Object = "For each of these statements, indicate whether they are certain, possible, or impossible."
                             Dim tx1_c As Object = ""
-                            scarica_es()
                             p_cons8(testo_c, 90, 18, 12, 2, True, tx1_c, 2)
                             Dim l_1 As Object
                             Dim l_2 As Object
@@ -435,7 +429,6 @@ Module ExerciseController4
                         If u = "inizio" Then
                             Dim testo_c As Object = "For each of these statements, indicate whether they are certain, possible, or impossible."
                             Dim tx1_c As Object = ""
-                            scarica_es()
                             p_cons8(testo_c, 90, 18, 12, 2, True, tx1_c, 2)
                             Dim l_1 As Object
                             Dim l_2 As Object

@@ -16,7 +16,6 @@ Module ExerciseModule
                         memorizza(, , , , , , , , , , , , , True, , , , , )
                         Select Case stato
                             Case "inizio"
-                                scarica_es()
                                 ' The fourth argument is the exercise number, 1 to 4, one per
                                 ' method.
                                 p_cons8("Complete the rows by always adding 1 to the starting numbers as you can see in the example already worked out in the first row.", 90, 16, 12, 1, True, spieg_scrivi, 1)
@@ -65,7 +64,6 @@ Module ExerciseModule
                         memorizza(, , , , , , , , , , , , , True, , , , , )
                         Select Case stato
                             Case "inizio"
-                                scarica_es()
                                 p_cons8("Complete the rows by always subtracting 1 from the starting numbers as you can see in the example already worked out in the first row.", 90, 16, 12, 2, True, spieg_scrivi, 1)
                                 Dim c, dim_c, t_t, px, py, sfondo, fonte
                                 Dim tc = {Color.Black}
@@ -100,7 +98,6 @@ Module ExerciseModule
                         memorizza(, , , , , , , , , , , , , True, , , , , )
                         Select Case stato
                             Case "inizio"
-                                scarica_es()
                                 p_cons8("Complete the rows by always adding 10 to the starting numbers as you can see in the example already worked out in the first row.", 90, 16, 12, 3, True, spieg_scrivi, 1)
                                 Dim c, dim_c, t_t, px, py, sfondo, fonte
                                 Dim tc = {Color.Black}
@@ -135,7 +132,6 @@ Module ExerciseModule
                         memorizza(, , , , , , , , , , , , , True, , , , , )
                         Select Case stato
                             Case "inizio"
-                                scarica_es()
                                 p_cons8("Complete the rows by always subtracting 10 from the starting numbers as you can see in the example already worked out in the first row.", 90, 16, 12, 4, True, spieg_scrivi, 1)
                                 Dim c, dim_c, t_t, px, py, sfondo, fonte
                                 Dim tc = {Color.Black}

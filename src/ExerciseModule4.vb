@@ -13,7 +13,6 @@ Module ExerciseModule4
                             Dim testo1, testo2
                             testo1 = "Put the result of the operations in the left column and then rewrite the operation in the right column, replacing the first two addends with their result, as in the example."
                             testo2 = "Every time you type an incorrect character, an error is recorded. This type of immediate error checking applies every time you have to complete a yellow card."
-                            scarica_es()
                             ' The last argument is 1 for the fill-in drills and 3 for the button
                             ' questions in this module.
                             prep_cons.p_cons8(testo1, 120, 18, 12, 1, True, testo2, 1)
@@ -95,7 +94,6 @@ Module ExerciseModule4
                             Dim testo1, testo2
                             testo1 = "Put the result of the operations in the left column and then rewrite the operation in the right column, substituting the second and third numbers with their result, as in the example."
                             testo2 = "Every time you type an incorrect character, an error is recorded."
-                            scarica_es()
                             prep_cons.p_cons8(testo1, 120, 18, 12, 1, True, testo2, 1)
                             Dim col1, col2, dx, dy, colo, st, alu, misu
                             col1 = Color.LightCyan
@@ -274,7 +272,6 @@ Module ExerciseModule4
                             Dim testo1, testo2
                             testo1 = "Rewrite the operation in the right column, replacing the addends inside the parentheses with their result, as in the example."
                             testo2 = "Immediate error check."
-                            scarica_es()
                             prep_cons.p_cons8(testo1, 100, 18, 12, 1, True, testo2, 1)
                             Dim col1, col2, dx, dy, colo, st, alu, misu
                             col1 = Color.LightCyan
@@ -352,7 +349,6 @@ Module ExerciseModule4
                             Dim testo1, testo2
                             testo1 = "These two operations have the same addends but have been associated differently. Mentally calculate the result and indicate which of the two associations is easier to solve."
                             testo2 = "Press the right button."
-                            scarica_es()
                             prep_cons.p_cons8(testo1, 150, 18, 12, 1, True, testo2, 3)
                             Dim col1, col2, dx, dy, colo, st, alu, misu
                             col1 = Color.LightCyan
@@ -396,7 +392,6 @@ Module ExerciseModule4
                             Dim testo1, testo2
                             testo1 = "Even in these two operations, the addends are associated differently. Which is easier to solve?"
                             testo2 = "press the right button."
-                            scarica_es()
                             prep_cons.p_cons8(testo1, 100, 18, 12, 1, True, testo2, 3)
                             Dim col1, col2, dx, dy, colo, st, alu, misu
                             col1 = Color.LightCyan
@@ -438,7 +433,6 @@ Module ExerciseModule4
                             Dim testo1, testo2
                             testo1 = "Rewrite the operations in the left column in the right column, associating (with a parenthesis) the addends in the most convenient way, that is, the easiest to solve (see the example)."
                             testo2 = "Immediate error check."
-                            scarica_es()
                             prep_cons.p_cons8(testo1, 100, 12, 12, 1, True, testo2, 1)
                             Dim col1, col2, dx, dy, colo, st, alu, misu
                             col1 = Color.LightCyan

@@ -16,7 +16,6 @@ Module ExerciseModule6
 "Under each digit there is a yellow card where you write the value of that digit; look at the example."
                             Dim msg3 As String = "Press the 'Enter' key to move to the next card. If the wrong key is pressed, an error is recorded."
 
-                            scarica_es()
                             p_cons8(msg2, 100, 16, 12, 5, True, msg3, 1)
                             p_l1_11({60}, {150}, {"1 2 5", "3 3 3", "5 4", "4 0 6", "2 3 0", "6 3", "2 4 4", "8 0 0", "6 0"}, calc_posx(30, 210, 3, 3), calc_posy(150, 150, 3, 3), {New Font("arial", 36 * rsh, FontStyle.Bold)}, {1}, {0}, {Color.Black}, {Color.Transparent})
                             ' 3 rows of 12 positions give the 36 cards that the 36-entry text list
@@ -82,7 +81,6 @@ Module ExerciseModule6
 "Under each digit there is a yellow card where you write the value of that digit; look at the example."
                             Dim msg3 As String = "Press the 'Enter' key to move to the next card. If the wrong key is pressed, an error is recorded."
 
-                            scarica_es()
                             p_cons8(msg2, 100, 16, 12, 5, True, msg3, 1)
                             p_l1_11({60}, {150}, {"1 3 4", "2 2 2", "3 6", "2 0 4", "3 5 0", "7 4", "4 5 5", "6 0 0", "5 0"}, calc_posx(30, 210, 3, 3), calc_posy(150, 150, 3, 3), {New Font("arial", 36 * rsh, FontStyle.Bold)}, {1}, {0}, {Color.Black}, {Color.Transparent})
                             Dim posx As Object = calc_posx(25, 42, 3, 12)

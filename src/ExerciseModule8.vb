@@ -13,7 +13,6 @@ Module ExerciseModule8
                             Dim lab As Object = "Perform the following subtractions, putting an 'n' when the operation cannot be carried out."
                             'tabella ----------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------
                             Dim tab As Object = prep_testo.spieg_scrivi_tab_t_3
-                            scarica_es()
                             prep_cons.p_cons8(lab, 110, 18, 12, 5, True, tab, 2)
                             'tavole calcolo verticale -----------------------------------------------------------------------------------------------------------------------------------------------------------------------------------
 
@@ -87,7 +86,6 @@ Module ExerciseModule8
                             'frase --------------------------------------------------------------------------------------------------
                             Dim lab As Object = "Click on the subtractions that can be solved."
                             Dim lab1 As Object = ""
-                            scarica_es()
                             prep_cons.p_cons8(lab, 110, 18, 12, 5, True, lab1, 2)
 
                             'tabella per le risposte ----------------------------------------------------------------------------------------------------------
@@ -126,7 +124,6 @@ Module ExerciseModule8
                             'frase --------------------------------------------------------------------------------------------------
                             Dim lab As Object = "Click on the subtractions that have a result equal to zero."
                             Dim lab1 As Object = ""
-                            scarica_es()
                             prep_cons.p_cons8(lab, 110, 18, 12, 5, True, lab1, 2)
 
                             'tabella per le risposte ----------------------------------------------------------------------------------------------------------
@@ -161,7 +158,6 @@ Module ExerciseModule8
                             'frase --------------------------------------------------------------------------------------------------
                             Dim lab As Object = "Click on the subtractions that have a result equal to the first number."
                             Dim lab1 As Object = ""
-                            scarica_es()
                             prep_cons.p_cons8(lab, 110, 18, 12, 5, True, lab1, 2)
 
                             'tabella per le risposte ----------------------------------------------------------------------------------------------------------

@@ -87,7 +87,6 @@ Module ExerciseScreen2
                 ' The table is drawn and checking is armed only when memorizza reports the
                 ' "inizio" state. Any other state leaves the screen as it is.
                 If mem1 = "inizio" Then
-                    scarica_es()
                     Call p_cons8("Complete the rows by adding 1 to each starting number, as shown in the example already completed in the first row.", 90, 18, 12, 1, True, spieg_scrivi, 1)
                     ' The 5x5 grid has 25 cells filled row by row. Column 1 (light blue) holds the
                     ' starting numbers; the yellow cells are the steps.
@@ -135,7 +134,6 @@ Module ExerciseScreen2
                 Dim mem1 As Object = memorizza(,,,,,,,,,,, True,,,,,,,)
                 Dim mem2 As Object = memorizza(,,,,,,,,,,,,, True,,,,,)
                 If mem1 = "inizio" Then
-                    scarica_es()
                     Call p_cons8("Complete the rows by subtracting 1 from each starting number, as shown in the example already completed in the first row.", 90, 18, 12, 2, True, spieg_scrivi, 1)
                     Call p_t({40}, {95}, {"23", "22", "21", "20", "19",
                             "203", "", "", "", "",
@@ -174,7 +172,6 @@ Module ExerciseScreen2
                 Dim mem1 As Object = memorizza(,,,,,,,,,,, True,,,,,,,)
                 Dim mem2 As Object = memorizza(,,,,,,,,,,,,, True,,,,,)
                 If mem1 = "inizio" Then
-                    scarica_es()
                     Call p_cons8("Complete the rows by adding 10 to each starting number, as shown in the example already completed in the first row.", 90, 18, 12, 3, True, spieg_scrivi, 1)
                     Call p_t({40}, {95}, {"80", "90", "100", "110", "120",
                             "770", "", "", "", "",
@@ -214,7 +211,6 @@ Module ExerciseScreen2
                 Dim mem1 As Object = memorizza(,,,,,,,,,,, True,,,,,,,)
                 Dim mem2 As Object = memorizza(,,,,,,,,,,,,, True,,,,,)
                 If mem1 = "inizio" Then
-                    scarica_es()
                     Call p_cons8("Complete the rows by subtracting 10 from each starting number, as shown in the example already completed in the first row.", 90, 18, 12, 4, True, spieg_scrivi, 1)
                     Call p_t({40}, {95}, {"120", "110", "100", "90", "80",
                             "810", "", "", "", "",
@@ -254,7 +250,6 @@ Module ExerciseScreen2
                 Dim mem1 As Object = memorizza(,,,,,,,,,,, True,,,,,,,)
                 Dim mem2 As Object = memorizza(,,,,,,,,,,,,, True,,,,,)
                 If mem1 = "inizio" Then
-                    scarica_es()
                     Call p_cons8("Complete the rows by adding 100 to each starting number, as shown in the example already completed in the first row.", 90, 18, 12, 4, True, spieg_scrivi, 1)
                     Call p_t({40}, {95}, {"280", "380", "480", "580", "680",
                             "770", "", "", "", "",
@@ -294,7 +289,6 @@ Module ExerciseScreen2
                 Dim mem1 As Object = memorizza(,,,,,,,,,,, True,,,,,,,)
                 Dim mem2 As Object = memorizza(,,,,,,,,,,,,, True,,,,,)
                 If mem1 = "inizio" Then
-                    scarica_es()
                     Call p_cons8("Complete the rows by subtracting 100 from each starting number, as shown in the example already completed in the first row.", 90, 18, 12, 4, True, spieg_scrivi, 1)
                     Call p_t({40}, {95}, {"680", "580", "480", "380", "280",
                             "1170", "", "", "", "",

@@ -13,7 +13,6 @@ Module Exercises2
                                 Dim testo, archi As Object
                                 testo = "The two texts written in yellow differ only by one little word; in the first there is an 'and' and in the second an 'or'. Read them carefully, then answer the questions with yes/no."
                                 archi = ""
-                                scarica_es()
                                 ' The instructions are shown first and the exercise rows are laid
                                 ' out after them.
                                 p_cons8(testo, 80, 14, 12, 5, True, archi, 2)
@@ -112,7 +111,6 @@ Module Exercises2
                                 Dim testo, archi As Object
                                 testo = "The two texts written in yellow differ only by one little word; in the first there is an 'and' and in the second an 'or'. Read them carefully, then answer the questions with yes/no."
                                 archi = ""
-                                scarica_es()
                                 p_cons8(testo, 80, 14, 12, 5, True, archi, 2)
                                 '¢-----------------------------------------------------------prep_la
                                 Dim col_foglio, col_txt
@@ -198,7 +196,6 @@ Module Exercises2
                                 Dim testo, archi As Object
                                 testo = "The two texts written in yellow differ only by one little word; in the first there is an 'and' and in the second an 'or'. Read them carefully, then answer the questions with yes/no."
                                 archi = ""
-                                scarica_es()
                                 p_cons8(testo, 80, 14, 12, 5, True, archi, 2)
                                 '¢-----------------------------------------------------------prep_la
                                 Dim col_foglio, col_txt

@@ -24,7 +24,6 @@ Module IntegerExercises
                         If num1 = "inizio" Then
                             Dim frase As Object = "Complete the operations in the table by filling in the missing value."
                             Dim frase2 As Object = "Press the 'Enter' key to move to the next box. If the wrong key is pressed, an error is recorded."
-                            scarica_es()
                             prep_cons.p_cons8(frase, 100, 18, 12, 5, True, frase2, 1)
                             Dim pos1, pos2, sfx, sfy, fr, grd, col, gr_col, col_lab As Object
                             grd = New Integer() {2}
@@ -142,7 +141,6 @@ Module IntegerExercises
                         If num1 = "inizio" Then
                             Dim frase As Object = "Complete the operations in the table by filling in the missing value."
                             Dim frase2 As Object = "Press the 'Enter' key to move to the next box. If the wrong key is pressed, an error is recorded."
-                            scarica_es()
                             prep_cons.p_cons8(frase, 100, 18, 12, 5, True, frase2, 1)
                             Dim pos1, pos2, sfx, sfy, fr, grd, col, gr_col, col_lab As Object
                             grd = New Integer() {2}
