@@ -38,7 +38,7 @@ Module AngleLesson
         If sotto_es = 1 Then
             If memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) <> "inizio" Then Exit Sub
             scarica_es()
-            p_cons8(testo, 90, 16, 10, 1, True, "", 3)
+            p_cons8(testo, 90, 16, 10, 1, True, "Each angle of the polygon is marked in magenta. Click inside the mark of an angle to colour it; a click anywhere else counts as an error.", 3)
             p_foglio_dis_6(519, 560, 0, 91, Color.LightBlue, True)
             p_pol(px, py, Color.GreenYellow, Color.Black, 2)
             p_sett_circ_pol(px, py, 30, 1, Color.Magenta, -1)
@@ -155,17 +155,6 @@ Module AngleLesson
 
     Private Sub esercizio07()
         disegna(5, "concave")
-    End Sub
-
-    Sub inizio()
-        Select Case MainForm.rit.Visible
-            Case False
-                p_schermo()
-            Case True
-                n_intervento = 0
-                scarica_tutto()
-                ritorno()
-        End Select
     End Sub
 
     Sub prep_int()
