@@ -38,19 +38,37 @@ Public Class GeometryTests
         MainForm.inizio.PerformClick()
         Assert.That(MainForm.porta_cons.Text, Does.StartWith("On the page you see 3 numbered dots."))
         Assert.That(MainForm.p.Visible, [Is].True)
+        ' Only the space bar draws the line.
+        TP.KeyDown(MainForm.p, Keys.A)
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("99"))
         TP.KeyDown(MainForm.p, Keys.Space)
         TP.KeyDown(MainForm.p, Keys.Space)
         Assert.That(MainForm.porta_cons.Text, Does.StartWith("What you have drawn is an angle"))
         ' Left of the vertex, dot 2 at (100, 200): outside the angle.
         ClickSheet(60, 200)
-        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
-        Assert.That(MainForm.punti.Text, [Is].EqualTo("99"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("98"))
         Assert.That(sotto_es, [Is].EqualTo(4))
         ClickSheet(250, 200)
         Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
         Assert.That(MainForm.inizio.Text, [Is].EqualTo("Proceed"))
         MainForm.inizio.PerformClick()
         Assert.That(esercx, [Is].EqualTo(2))
+    End Sub
+
+    <Test>
+    Public Sub EveryRightAngleAndNoOtherIsToBeColoured()
+        StartExercise(39, 6)
+        Assert.That(MainForm.porta_cons.Text, [Is].EqualTo("Color only the right angles."))
+        ' Inside the angle of 60 degrees at (420, 230), then inside the two right angles.
+        ClickSheet(410, 171)
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("97"))
+        ClickSheet(160, 190)
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        ClickSheet(200, 330)
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("97"))
     End Sub
 
     <Test>
