@@ -339,8 +339,8 @@ Module ExerciseController3
                     Case 1
                         Select Case memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                             Case Is = "inizio"
-                                Dim testo1 As String = "Completa il cartellino con la seconda risposta."
-                                Dim testo2 As String = "Completare la risposta digitando i caratteri appropriati. Ogni errore di battitura viene registrato. Alla fine premere 'Invio'."
+                                Dim testo1 As String = "Complete the card with the second answer."
+                                Dim testo2 As String = "Complete the answer by typing the appropriate characters. Every typing error is recorded. At the end, press 'Enter'."
                                 p_cons3(testo1, testo2, 1)
                                 att_scrivi_etich_mezzo_t("414", tt(2), " people remain on the train.", 2, True)
                         End Select

@@ -293,9 +293,9 @@ Module ExerciseRunner16
                     Case 1 'scrive la risposta
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
                             Dim testo_cons1 As String =
-                                "Completa il cartellino con la seconda risposta."
+                                "Complete the card with the second answer."
                             Dim testo_cons2 As String =
-                                "Completare la risposta digitando i caratteri appropriati. Ogni errore di battitura viene registrato. Alla fine premere 'Invio'."
+                                "Complete the answer by typing the appropriate characters. Every typing error is recorded. At the end, press 'Enter'."
                             prep_cons.p_cons3(testo_cons1, testo_cons2, 1)
                             vecchie.att_scrivi_etich_mezzo_t("14", tt(2), " euros in change.", 7, True)
                         End If

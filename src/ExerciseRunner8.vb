@@ -236,10 +236,10 @@ Module ExerciseRunner8
                         'istruzioni prima fase_ _________________________________________________________________________________
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
 
-                            p_cons8("Risolvi questo problema ad un'operazione. Attenzione che in questo problema ci sono dati inutili. Premi 'Continua' per incominciare.", 110, 18, 12, 9, True, "", 3)
+                            p_cons8("Solve this problem with one operation. Note that this problem contains useless data. Click 'Continue' to begin.", 110, 18, 12, 9, True, "", 3)
 
                             p_rtb(120, 560, 0, 80, Color.Yellow, "probl_21", "f.i.n.e.24")
-                            p_t({28, 28, 28, 28}, {350, 350, 350, 550}, {"Figurine possedute da Luca = ", "Figurine regalate a Luigi        = ", "Figurine possedute da Luigi =  ", "Ora Luigi possiede ........"}, {1, 1, 1, 1}, {300, 335, 370, 540}, {Color.Yellow}, {Color.Black}, ({New Drawing.Font("Arial", 12 * rsh, FontStyle.Bold)}))
+                            p_t({28, 28, 28, 28}, {350, 350, 350, 550}, {"Stickers Luca has = ", "Stickers given to Luigi = ", "Stickers Luigi has = ", "Now Luigi has ........"}, {1, 1, 1, 1}, {300, 335, 370, 540}, {Color.Yellow}, {Color.Black}, ({New Drawing.Font("Arial", 12 * rsh, FontStyle.Bold)}))
 
                             p_t2_7({200}, {40}, {1}, {439}, {Color.White}, {""}, (18))
 
@@ -255,15 +255,15 @@ Module ExerciseRunner8
                         'istruzioni prima fase_ _________________________________________________________________________________
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
 
-                            p_cons3("Completa la sezione dati scrivendo il numero relativo a quel dato. Se il dato è inutile non devi scrivere il relativo numero ma la parola 'inutile'.", spieg_scrivi, 2)
+                            p_cons3("Complete the data section by writing the number corresponding to that piece of data. If the data is useless, you should not write the number but the word 'useless'.", spieg_scrivi, 2)
 
                             ' The expected word is in Italian, matching the language of this
                             ' exercise's prompts.
-                            att_scrivi_tab_t_3({"inutile", "35", "48"}, {1, 2, 3}, tt, True)
+                            att_scrivi_tab_t_3({"useless", "35", "48"}, {1, 2, 3}, tt, True)
 
                         End If
                     Case > 1
-                        att_scrivi_tab_t_3({"inutile", "35", "48"}, {1, 2, 3}, tt, True)
+                        att_scrivi_tab_t_3({"useless", "35", "48"}, {1, 2, 3}, tt, True)
                 End Select
 
             Case 3
@@ -272,7 +272,7 @@ Module ExerciseRunner8
                         'istruzioni prima fase_ _________________________________________________________________________________
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
 
-                            p_cons1("Scrivi nel cartellino bianco l'operazione senza risultato e poi premi 'Invio'.")
+                            p_cons1("Write the operation without the result on the white card and then press 'Enter'.")
                             att_scrivi_etich_mult_t2_2({"35+48", "35+48=", "48+35", "48+35="}, 1)
 
                         End If
@@ -284,16 +284,16 @@ Module ExerciseRunner8
                     Case 1
                         'istruzioni prima fase_ _________________________________________________________________________________
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            p_cons3("Esegui l'operazione sul quadrettato (leggi le spiegazioni a fianco).", spieg_operaz, 1)
+                            p_cons3("Perform the operation on the grid (read the explanations beside it).", spieg_operaz, 1)
                             p_operaz(400, 250, 30, 30, 5, 5, {"3", "5", "+", "4", "8", "="}, {2, 3, 4, 2, 3, 4}, {2, 2, 2, 3, 3, 3}, {2}, {4}, {3}, 18, 1)
                             ' For 35 + 48 = 83 there is a carry from the units (5 + 8 = 13), but
                             ' only the result digits are listed: "3" in column 3 and "8" in column
                             ' 2.
-                            att_operaz({"3", "8"}, {3, 2}, {4, 4}, New Integer(0) {}, New Object() {"Scrivi il risultato"}, New Integer(0) {}, 5, 5, 1)
+                            att_operaz({"3", "8"}, {3, 2}, {4, 4}, New Integer(0) {}, New Object() {"Write the result"}, New Integer(0) {}, 5, 5, 1)
 
                         End If
                     Case > 1
-                        att_operaz({"3", "8"}, {3, 2}, {4, 4}, New Integer(0) {}, New Object() {"Scrivi il risultato"}, New Integer(0) {}, 5, 5, 1)
+                        att_operaz({"3", "8"}, {3, 2}, {4, 4}, New Integer(0) {}, New Object() {"Write the result"}, New Integer(0) {}, 5, 5, 1)
 
                 End Select
             Case 5
@@ -314,13 +314,13 @@ Module ExerciseRunner8
                             ' The card shows 48 + 35 while the grid in step 4 used 35 + 48. Both
                             ' orders were accepted in step 3.
                             t2_t(1).Text = "48 + 35 = 83"
-                            p_cons3("Completa il cartellino con la risposta.", spieg_scrivi_etich_mezzo_t, 1)
-                            ' Here the expected entry includes the unit word, "83 figurine", and
+                            p_cons3("Complete the card with the answer.", spieg_scrivi_etich_mezzo_t, 1)
+                            ' Here the expected entry includes the unit word, "83 stickers", and
                             ' only the full stop follows.
-                            att_scrivi_etich_mezzo_t("83 figurine", tt(4), ".", 7, False)
+                            att_scrivi_etich_mezzo_t("83 stickers", tt(4), ".", 7, False)
                         End If
                     Case > 1
-                        att_scrivi_etich_mezzo_t("83 figurine", tt(4), ".", 7, False)
+                        att_scrivi_etich_mezzo_t("83 stickers", tt(4), ".", 7, False)
                 End Select
             Case 6
                 Select Case sotto_es
@@ -328,7 +328,7 @@ Module ExerciseRunner8
                         'istruzioni prima fase_ _________________________________________________________________________________
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
 
-                            p_cons1("Il problema  è finito, puoi procedere.")
+                            p_cons1("The problem is finished, you may proceed.")
                             att_niente()
 
                         End If
