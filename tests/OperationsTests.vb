@@ -233,6 +233,27 @@ Public Class OperationsTests
     End Sub
 
     <Test>
+    Public Sub Lesson36WholeOperationOnTheGridThenTheAnswerCardByNumber()
+        TP.OpenLesson(36)
+        ' Exercise 5: 58 + 34, written whole on the empty grid.
+        esercx = 5
+        MainForm.inizio.PerformClick()
+        GoOn()
+        Enter(t2_t(1), "58+34")
+        GoOn()
+        Grid("58+34=29" & vbCr)
+        AssertRight()
+        Assert.That(Square(2, 2, 5).Text & Square(3, 2, 5).Text & Square(4, 2, 5).Text, [Is].EqualTo("58+"))
+        GoOn()
+        ' The 3 is refused; the 9 stays, and the 2 completes it.
+        Enter(tt(1), "93")
+        AssertWrong(100)
+        Enter(tt(1), "2")
+        AssertRight()
+        Assert.That(tt(1).Text, Does.Contain("In total there are 92 flowers."))
+    End Sub
+
+    <Test>
     Public Sub Lesson37ResultLineAndDashHintComeOnTheWay()
         TP.OpenLesson(37)
         esercx = 3
