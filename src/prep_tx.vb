@@ -55,8 +55,13 @@ Module prep_tx
         Throw New NotImplementedException("p_t_7_bis")
     End Sub
 
-    ' Written by issue 11.
-    Public Sub p_t5_10(ByVal p1, ByVal p2, ByVal p3, ByVal p4, ByVal p5, ByVal p6, ByVal p7, ByVal p8)
-        Throw New NotImplementedException("p_t5_10")
+    ''' <summary>
+    ''' Places one box of t5_t for each text (a question the child answers in its box), with p_t's
+    ''' arguments.
+    ''' </summary>
+    Public Sub p_t5_10(ByVal alt, ByVal larg, ByVal testi, ByVal x, ByVal y, ByVal sfondi, ByVal colori, ByVal caratteri)
+        For i = 0 To quanti(testi, x, y) - 1
+            scrivi_casella(t5_t(prossimo("t5_t")), i, alt, larg, testi, x, y, sfondi, colori, caratteri)
+        Next
     End Sub
 End Module
