@@ -135,6 +135,7 @@ Module ExerciseRunner
                         tip_es = memorizza(, , , , , , , , , , , True)
 
                         If tip_es = "inizio" Then
+                            scarica_es() ' each item builds its abacus and its card in the first slots
                             Dim testo As String, sott As String
                             testo = "Write the number shown on the abacus (8 times) and then press 'Enter'."
                             sott = ""
@@ -142,11 +143,11 @@ Module ExerciseRunner
 
                             p_cons8(testo, 70, 18, 12, 0, True, sott, 2)
                             Dim num As Integer
-                            ' Only ne = 1 builds the abacus with p_abaco; items 2 to 8 redraw the
-                            ' same abacus with abaco_rappr_num. This list is the same as the one
+                            ' Each item builds the abacus again with p_abaco, after scarica_es, so
+                            ' that its card is t1_t(1). This list is the same as the one
                             ' in esercizio04, and its length must equal eserc(3) = 8.
                             num = Choose(ne, 27, 4, 40, 32, 123, 234, 204, 503) 'num da vis su abaco
-                            If ne = 1 Then p_abaco(540, 350, 10, 450, 3, 0, num)
+                            p_abaco(540, 350, 10, 450, 3, 0, num)
                             If ne > 1 Then
                                 abaco_rappr_num(pt, 3, 0, num) 'ATTENZIONE: questo è in battle!! (ATTENZ ATTENZ)
                             End If
@@ -201,6 +202,7 @@ Module ExerciseRunner
                         tip_es = memorizza(, , , , , , , , , , , True)
 
                         If tip_es = "inizio" Then
+                            scarica_es() ' each item builds its abacus and its buttons in the first slots
                             Dim testo As String, sott As String
 
 
@@ -215,7 +217,7 @@ Module ExerciseRunner
                             ' of the number at each position, e.g. ne = 1 gives 27 and
                             ' "twenty-seven".
                             num = Choose(ne, 27, 4, 40, 32, 123, 234, 204, 503) 'num da vis su abaco
-                            If ne = 1 Then p_abaco(540, 350, 10, 450, 3, 0, num)
+                            p_abaco(540, 350, 10, 450, 3, 0, num)
                             If ne > 1 Then
                                 abaco_rappr_num(pt, 3, 0, num) 'ATTENZIONE: questo è in battle!! (ATTENZ ATTENZ)
                             End If
@@ -303,6 +305,7 @@ Module ExerciseRunner
                 Select Case sotto_es
                     Case 1
                         If tip_es = "inizio" Then
+                            If ne = 1 Then scarica_es() ' the buttons of exercise 4 go
                             Dim testo As String, sott As String
                             testo = "Represent the number written on the white label on the abacus and then press 'Enter'."
                             'attenz che l abaco mostri solo senza carta
@@ -366,6 +369,7 @@ Module ExerciseRunner
                     Case 1
                         Dim tip_es = memorizza(, , , , , , , , , , , True) 'tipo esercizio
                         If tip_es = "inizio" Then
+                            scarica_es()
                             Dim testo As String, sott As String
                             testo = "Write the number in letters as shown in the example. Press 'Enter' to move to the next card."
                             sott = "You must be very careful when typing the correct letters on the keyboard, as any typing errors are immediately recorded and the typing process doesn't continue until you press the correct character. Once you've completed a card, you must press 'Enter' to move on to the next one."
@@ -428,6 +432,7 @@ Module ExerciseRunner
                     Case 1
                         Dim tip_es = memorizza(, , , , , , , , , , , True) 'tipo esercizio
                         If tip_es = "inizio" Then
+                            scarica_es()
                             Dim testo As String, sott As String
                             testo = "Write the number in digits as in the example."
                             sott = ""
