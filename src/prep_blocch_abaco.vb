@@ -119,15 +119,18 @@ Module prep_blocch_abaco
         blocchi_val = valore
         num = valore
         Dim larg = 530 / tipi, alt = 440, cella_x = (larg - 16) / 3, cella_y = (alt - 16) / 3
-        For i = 0 To 10 * tipi - 1
-            Dim p = pt(prossimo("pt"))
-            If i = 0 Then blocchi_pt = Array.IndexOf(pt, p)
+        blocchi_pt = prossimo("pt")
+        For i = 1 To 10 * tipi - 1
+            prossimo("pt")
+        Next
+        ' The areas first, so that the blocks are placed above them.
+        For i = 10 * tipi - 1 To 0 Step -1
+            Dim p = pt(blocchi_pt + i)
             Dim area = If(i < 9 * tipi, i \ 9, i - 9 * tipi)
             If i < 9 * tipi Then
                 disponi(p, cella_y - 4, cella_x - 4, 10 + area * larg + 8 + (i Mod 3) * cella_x + 2, 98 + ((i Mod 9) \ 3) * cella_y + 2, 0)
             Else
                 disponi(p, alt, larg - 4, 10 + area * larg, 90, 0)
-                p.SendToBack()
             End If
             p.BackColor = colore_area(tipi - 1 - area)
             p.SizeMode = PictureBoxSizeMode.Normal
@@ -164,8 +167,8 @@ Module prep_blocch_abaco
         Dim lato = Math.Min(w, h) * 0.9
         Dim bw, bh As Single
         Select Case potenza
-            Case 0 : bw = lato / 3 : bh = bw
-            Case 1 : bh = lato : bw = lato / 10
+            Case 0 : bw = lato / 2 : bh = bw
+            Case 1 : bh = h * 0.9 : bw = Math.Min(w / 2, bh / 10)
             Case Else : bw = lato * If(potenza = 3, 0.75, 1) : bh = bw
         End Select
         Dim x0 = (w - bw) / 2, y0 = (h - bh) / 2

@@ -9,7 +9,7 @@ Module variabili_public
     Public salva_int As Object
 
     ' Items of each exercise type 1 to 12, the current type, the last type and the current item.
-    Public eserc(12) As Object
+    Public eserc(14) As Object
     Public esercx As Object
     Public ult_eserc As Object
     Public ne As Object
