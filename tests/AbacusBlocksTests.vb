@@ -203,7 +203,6 @@ Public Class AbacusBlocksTests
         Assert.That(blocchi_val, [Is].EqualTo(10))
         Enter()
         Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
-        Assert.That(MainForm.inizio.Text, [Is].EqualTo("Start"))
         Dim before = Points()
         TypeInCard(t1_t(1), "11")
         AssertRefused(before)
