@@ -64,7 +64,7 @@ Module attiva_scrivi
             For Each c In caselle
                 tab_domande.Add(t5_t(c).Text)
             Next
-            t5_t(caselle(0)).Focus()
+            metti_cursore(t5_t(caselle(0)))
             sotto_es = 2
             Return
         End If
@@ -78,17 +78,18 @@ Module attiva_scrivi
         Dim casella = t5_t(tab_caselle(tab_riga))
         Dim codice = memorizza(, , , , , , , , , , , , , , , , , True)
         If memorizza(, , , , , , , , True) <> tab_caselle(tab_riga) Or codice < 32 Then
-            casella.Focus()
+            metti_cursore(casella)
             Return
         End If
         Dim risposta As String = tab_risposte(tab_riga)
         If Not risposta.StartsWith(tab_scritto & ChrW(codice)) Then
             errore()
-            casella.Focus()
+            metti_cursore(casella)
             Return
         End If
         tab_scritto = tab_scritto & ChrW(codice)
         casella.Text = tab_domande(tab_riga) & " " & tab_scritto
+        metti_cursore(casella)
         If tab_scritto <> risposta Then Return
         casella.BackColor = Color.GreenYellow
         tab_riga += 1
@@ -97,8 +98,16 @@ Module attiva_scrivi
             esatto()
             p_inizio(3, scorri)
         Else
-            t5_t(tab_caselle(tab_riga)).Focus()
+            metti_cursore(t5_t(tab_caselle(tab_riga)))
         End If
+    End Sub
+
+    ' Gives the box the keys with the cursor after its text, its last line in view.
+    Private Sub metti_cursore(ByVal casella)
+        casella.Focus()
+        casella.SelectionStart = Len(casella.Text)
+        casella.SelectionLength = 0
+        casella.ScrollToCaret()
     End Sub
 
     ' att_scrivi_etich_t_3b: the number expected, the card, its text before and what is written.
@@ -120,7 +129,7 @@ Module attiva_scrivi
             etich_base = etich_casella.Text
             etich_scritto = ""
             etich_casella.Enabled = True
-            etich_casella.Focus()
+            metti_cursore(etich_casella)
             sotto_es = 2
             Return
         End If
@@ -147,6 +156,6 @@ Module attiva_scrivi
             etich_scritto = etich_scritto & ChrW(codice)
         End If
         etich_casella.Text = etich_base & etich_scritto
-        etich_casella.Focus()
+        metti_cursore(etich_casella)
     End Sub
 End Module

@@ -25,6 +25,7 @@ Module prep_blocch_abaco
         disponi(pt(abaco_pt), alt - 80, larg, sinistra, basso - alt + 10, 0)
         pt(abaco_pt).SizeMode = PictureBoxSizeMode.Normal
         pt(abaco_pt).BorderStyle = BorderStyle.None
+        pt(abaco_pt).BackColor = MainForm.BackColor
         Dim fon = New Font("arial", 12 * rsh, FontStyle.Bold)
         For r = 0 To n
             Dim c = lt(prossimo("lt"))
