@@ -202,7 +202,6 @@ Module ExerciseRunner
                         tip_es = memorizza(, , , , , , , , , , , True)
 
                         If tip_es = "inizio" Then
-                            scarica_es() ' each item builds its abacus and its buttons in the first slots
                             Dim testo As String, sott As String
 
 
@@ -217,7 +216,7 @@ Module ExerciseRunner
                             ' of the number at each position, e.g. ne = 1 gives 27 and
                             ' "twenty-seven".
                             num = Choose(ne, 27, 4, 40, 32, 123, 234, 204, 503) 'num da vis su abaco
-                            p_abaco(540, 350, 10, 450, 3, 0, num)
+                            If ne = 1 Then p_abaco(540, 350, 10, 450, 3, 0, num)
                             If ne > 1 Then
                                 abaco_rappr_num(pt, 3, 0, num) 'ATTENZIONE: questo è in battle!! (ATTENZ ATTENZ)
                             End If
@@ -305,7 +304,6 @@ Module ExerciseRunner
                 Select Case sotto_es
                     Case 1
                         If tip_es = "inizio" Then
-                            If ne = 1 Then scarica_es() ' the buttons of exercise 4 go
                             Dim testo As String, sott As String
                             testo = "Represent the number written on the white label on the abacus and then press 'Enter'."
                             'attenz che l abaco mostri solo senza carta
@@ -369,7 +367,6 @@ Module ExerciseRunner
                     Case 1
                         Dim tip_es = memorizza(, , , , , , , , , , , True) 'tipo esercizio
                         If tip_es = "inizio" Then
-                            scarica_es()
                             Dim testo As String, sott As String
                             testo = "Write the number in letters as shown in the example. Press 'Enter' to move to the next card."
                             sott = "You must be very careful when typing the correct letters on the keyboard, as any typing errors are immediately recorded and the typing process doesn't continue until you press the correct character. Once you've completed a card, you must press 'Enter' to move on to the next one."
@@ -432,7 +429,6 @@ Module ExerciseRunner
                     Case 1
                         Dim tip_es = memorizza(, , , , , , , , , , , True) 'tipo esercizio
                         If tip_es = "inizio" Then
-                            scarica_es()
                             Dim testo As String, sott As String
                             testo = "Write the number in digits as in the example."
                             sott = ""

@@ -15,7 +15,6 @@ Partial Module ExerciseRunner6
                 Dim stato_view As Object
                 stato_view = memorizza(, , , , , , , , , , , , , True)
                 If stato = "inizio" Then
-                    scarica_es()
                     Dim cons_testo_first As Object = "Add 23 to the number represented by the blocks and then press 'Enter'. You can add the ones place first and then the tens place, or vice versa."
                     Dim cons_testo_on_click_blocc As Object = spieg_blocc_mod_ok
                     p_cons8(cons_testo_first, 80, 14, 12, 0, True, cons_testo_on_click_blocc, 1)
@@ -71,7 +70,6 @@ Partial Module ExerciseRunner6
                 stato = memorizza(, , , , , , , , , , , True)
                 stato_view = memorizza(, , , , , , , , , , , , , True)
                 If stato = "inizio" Then
-                    scarica_es()
                     Dim cons_testo_first As Object = "Using the arithmetic blocks, perform the addition problem written on the card."
                     Dim cons_testo_on_click_blocc As Object = spieg_blocc_mod_ok
                     p_cons8(cons_testo_first, 80, 14, 12, 0, True, cons_testo_on_click_blocc, 1)
@@ -121,7 +119,6 @@ Partial Module ExerciseRunner6
                 stato = memorizza(, , , , , , , , , , , True)
                 stato_view = memorizza(, , , , , , , , , , , , , True)
                 If stato = "inizio" Then
-                    scarica_es()
                     Dim cons_testo_first As Object = "Using the arithmetic blocks, perform the addition problem written on the card. This addition function changes the tens and hundreds numbers."
                     Dim cons_testo_on_click_blocc As Object = spieg_blocc_mod_ok
                     p_cons8(cons_testo_first, 80, 14, 12, 0, True, cons_testo_on_click_blocc, 1)
@@ -169,7 +166,6 @@ Partial Module ExerciseRunner6
                 stato = memorizza(, , , , , , , , , , , True)
                 stato_view = memorizza(, , , , , , , , , , , , , True)
                 If stato = "inizio" Then
-                    scarica_es()
                     Dim cons_testo_first As Object = "Using the arithmetic blocks, perform the addition problem shown on the card. This addition involves two changes: the change between units and tens and between tens and hundreds."
                     Dim cons_testo_on_click_blocc As Object = spieg_blocc_mod_ok
                     p_cons8(cons_testo_first, 80, 14, 12, 0, True, cons_testo_on_click_blocc, 1)
@@ -219,7 +215,6 @@ Partial Module ExerciseRunner6
                 stato = memorizza(, , , , , , , , , , , True)
                 stato_view = memorizza(, , , , , , , , , , , , , True)
                 If stato = "inizio" Then
-                    scarica_es()
                     Dim cons_testo_first As Object = "Using the arithmetic blocks, perform the addition problem shown on the card. This addition involves two changes: the change between units and tens and between tens and hundreds."
                     Dim cons_testo_on_click_blocc As Object = spieg_blocc_mod_ok
                     p_cons8(cons_testo_first, 80, 14, 12, 1, True, cons_testo_on_click_blocc, 1)
@@ -268,7 +263,6 @@ Partial Module ExerciseRunner6
                 stato = memorizza(, , , , , , , , , , , True)
                 stato_view = memorizza(, , , , , , , , , , , , , True)
                 If stato = "inizio" Then
-                    scarica_es()
                     Dim cons_testo_first As Object = "Using the arithmetic blocks, perform the addition problem shown on the card. This addition involves two changes: the change between units and tens and between tens and hundreds."
                     Dim cons_testo_on_click_blocc As Object = spieg_blocc_mod_ok
                     p_cons8(cons_testo_first, 80, 14, 12, 1, True, cons_testo_on_click_blocc, 1)
@@ -324,7 +318,6 @@ Partial Module ExerciseRunner6
                 ' The sum is drawn only on the first sub-step and only when the stored state reads
                 ' "inizio". Later sub-steps only re-arm the answer check.
                 If stato_view_canc = "inizio" Then
-                    scarica_es()
                     Dim cons_stringa_testo_regola_att As Object = "Perform this addition. This addition has a tens carryover, that is, you have to change 10 ones into a ten, mentally carry it back to the tens column, and add it to the other tens."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -399,7 +392,6 @@ Partial Module ExerciseRunner6
                 stato_view_canc = memorizza(, , , , , , , , , , , True)
                 stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
                 If stato_view_canc = "inizio" Then
-                    scarica_es()
                     Dim cons_stringa_testo_regola_att As Object = "Do this addition. This addition also involves carrying a ten."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -461,7 +453,6 @@ Partial Module ExerciseRunner6
                 stato_view_canc = memorizza(, , , , , , , , , , , True)
                 stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
                 If stato_view_canc = "inizio" Then
-                    scarica_es()
                     Dim cons_stringa_testo_regola_att As Object = "Do this addition. In this addition there is a carry of one hundred."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -521,7 +512,6 @@ Partial Module ExerciseRunner6
                 stato_view_canc = memorizza(, , , , , , , , , , , True)
                 stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
                 If stato_view_canc = "inizio" Then
-                    scarica_es()
                     Dim cons_stringa_testo_regola_att As Object = "Perform this addition. In this addition there is a double carry: first a ten and then a hundred."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -582,7 +572,6 @@ Partial Module ExerciseRunner6
                 stato_view_canc = memorizza(, , , , , , , , , , , True)
                 stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
                 If stato_view_canc = "inizio" Then
-                    scarica_es()
                     Dim cons_stringa_testo_regola_att As Object = "Do this addition. This addition also involves a double carry: first a ten and then a hundred."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -643,7 +632,6 @@ Partial Module ExerciseRunner6
                 stato_view_canc = memorizza(, , , , , , , , , , , True)
                 stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
                 If stato_view_canc = "inizio" Then
-                    scarica_es()
                     Dim cons_stringa_testo_regola_att As Object = "Another addition with a double carryover (or change)"
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)

@@ -15,7 +15,6 @@ Module Exercises
                         ' The setup runs only when the first memorizza call returns "inizio". The
                         ' comparison is late-bound because esito is declared as Object.
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Add 23 ones (that is, 3 ones and 2 tens) to the number represented by the blocks and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(30)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"3T+23O="}, 24, {Color.Yellow})
@@ -58,7 +57,6 @@ Module Exercises
                         ' The setup runs only when memorizza returns "inizio". Later passes only
                         ' re-arm the check with target 61.
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Using the arithmetic blocks, perform the addition written on the card, that is, you must add 21 ones and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(40)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"4T+21O="}, 24, {Color.Yellow})
@@ -95,7 +93,6 @@ Module Exercises
                         Dim esito As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         Dim esito2 As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Using the arithmetic blocks, perform the addition written on the card and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(50)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"5T+40O="}, 24, {Color.Yellow})
@@ -132,7 +129,6 @@ Module Exercises
                         Dim esito As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         Dim esito2 As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Using the arithmetic blocks, perform the addition written on the card and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(50)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"5da+4da="}, 24, {Color.Yellow})
@@ -168,7 +164,6 @@ Module Exercises
                         Dim esito As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         Dim esito2 As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Using the arithmetic blocks, perform the addition written on the card and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(100)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"1h+3da="}, 24, {Color.Yellow})
@@ -205,7 +200,6 @@ Module Exercises
                         Dim esito As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         Dim esito2 As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Using the arithmetic blocks, perform the addition written on the card and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(100)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"1h+10da="}, 24, {Color.Yellow})
@@ -241,7 +235,6 @@ Module Exercises
                         Dim esito As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         Dim esito2 As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Using the arithmetic blocks, perform the addition written on the card and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(200)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"2h+12da="}, 24, {Color.Yellow})
@@ -277,7 +270,6 @@ Module Exercises
                         Dim esito As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         Dim esito2 As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Using the arithmetic blocks, perform the addition written on the card and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(300)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"3h+20da="}, 24, {Color.Yellow})
@@ -313,7 +305,6 @@ Module Exercises
                         Dim esito As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         Dim esito2 As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Using the arithmetic blocks, perform the addition written on the card and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(300)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"3h+15da="}, 24, {Color.Yellow})
@@ -349,7 +340,6 @@ Module Exercises
                         Dim esito As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         Dim esito2 As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Using the arithmetic blocks, perform the addition written on the card and then press 'Enter'.", 90, 18, 12, 1, True, prep_testo.spieg_blocc_mod_ok, 1)
                             prep_blocch_abaco.p_blocchi_1(300)
                             prep_tx.p_t_7({45}, {220}, {10}, {550}, {"3h+25u="}, 24, {Color.Yellow})
@@ -386,7 +376,6 @@ Module Exercises
                         Dim esito As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         Dim esito2 As Object = GeneralHelpers.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If esito = "inizio" Then
-                            GeneralHelpers.scarica_es()
                             prep_cons.p_cons8("Write the result of these operations without using the arithmetic blocks.", 90, 18, 12, 5, True, prep_testo.spieg_scrivi_tab_t_3, 1)
                             ' The twenty prompt strings are laid out with positions from calc_posx
                             ' and calc_posy. Their order fixes which answer in the list below each
