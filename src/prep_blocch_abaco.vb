@@ -147,8 +147,7 @@ Module prep_blocch_abaco
 
     ''' <summary>
     ''' Shows blocchi_val on the blocks: in each area as many blocks as the digit of its kind. With
-    ''' armati the places take the mouse and the empty ones show as outlines; without, the blocks
-    ''' are only a picture.
+    ''' armati (a check changes the blocks with the mouse) the empty places show as outlines too.
     ''' </summary>
     Public Sub mostra_blocchi(ByVal armati)
         For i = 0 To 9 * blocchi_tipi - 1
@@ -157,7 +156,6 @@ Module prep_blocch_abaco
             Dim pieno = (blocchi_val \ 10 ^ potenza) Mod 10 > i Mod 9
             p.Image = immagine_blocco(potenza, p.Width, p.Height, pieno)
             p.Visible = pieno Or armati
-            p.Enabled = armati
         Next
     End Sub
 
