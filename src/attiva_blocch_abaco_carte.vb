@@ -8,8 +8,8 @@ Module attiva_blocch_abaco_carte
 
     ''' <summary>
     ''' The child sets valore on the abacus of p_abaco: on the aste whole rods and decimali decimal
-    ''' rods each white card adds a bead with the left button and takes one with the right, nine
-    ''' beads at most and no exchange; 'Enter' checks. The first call arms the check; num keeps
+    ''' rods a click on a rod or on its white card adds a bead with the left button and takes one
+    ''' with the right, nine beads at most and no exchange; 'Enter' checks. The first call arms the check; num keeps
     ''' valore for the later calls.
     ''' </summary>
     Public Sub att_abaco_mod_ok(ByVal valore, ByVal aste, ByVal decimali)
@@ -43,8 +43,14 @@ Module attiva_blocch_abaco_carte
             Return
         End If
 
-        If oggetto = "l" And azione = "mousedown" Then
-            Dim potenza = abaco_aste - 1 - (memorizza(, , , , , , , , True) - abaco_lt)
+        ' The rod clicked, from the left: its card, or its column of the picture.
+        Dim asta = -1
+        If azione = "mousedown" And oggetto = "l" Then asta = memorizza(, , , , , , , , True) - abaco_lt
+        If azione = "mousedown" And oggetto = "pt" Then
+            If memorizza(, , , , , , , , True) = abaco_pt Then asta = Int(memorizza(, , , , , , , , , True) * (abaco_aste + abaco_dec) / pt(abaco_pt).Width)
+        End If
+        If asta >= 0 Then
+            Dim potenza = abaco_aste - 1 - asta
             If potenza >= asta_min And potenza <= asta_max Then
                 Dim passo As Long = 10 ^ (potenza + abaco_dec)
                 Dim perle = (abaco_val \ passo) Mod 10

@@ -171,7 +171,10 @@ Public Class AbacusBlocksTests
         Dim before = Points()
         Enter()
         AssertRefused(before)
-        Beads(0, 8, MouseButtons.Right)
+        ' The rod itself takes the clicks as its card does.
+        TestProgram.MouseDown(pt(abaco_pt), MouseButtons.Right, pt(abaco_pt).Width - 5)
+        Assert.That(abaco_val, [Is].EqualTo(8))
+        Beads(0, 7, MouseButtons.Right)
         Enter()
         AssertAccepted("Continue")
     End Sub
