@@ -810,7 +810,6 @@ Module ExerciseRunner7
                     ' cells as sub-step 1.
                     Case Is > 1
                         att_scrivi_tab_t4_3({"Fiat", "Renault", "Alfa Romeo", "5", "8", "3", "1", "4", "7", "2", "3"}, {10, 13, 16, 8, 11, 14, 17, 9, 12, 15, 18}, True)
-                        att_scrivi_tab_t4_3({"Fiat", "Renault", "Alfa Romeo", "5", "8", "3", "1", "4", "7", "2", "3"}, {10, 13, 16, 8, 11, 14, 17, 9, 12, 15, 18}, True)
 
                 End Select
 
