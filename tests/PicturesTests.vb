@@ -23,8 +23,16 @@ Public Class PicturesTests
     End Sub
 
     <Test>
-    Public Sub Lesson10PencilsAreDraggedAndTheCardIsCompleted()
-        StartExercise(10, 2)
+    Public Sub Lesson10DeskIsMeasuredWithPencilsClickedThenDragged()
+        TP.OpenLesson(10)
+        MainForm.inizio.PerformClick()
+        Assert.That(MainForm.porta_cons.Text, Does.StartWith("This is Luca's desk"))
+        TP.Click(ct(2))
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("98"))
+        TP.Click(ct(1))
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        MainForm.inizio.PerformClick()
         Assert.That(tt(1).Text, [Is].EqualTo("The desk is wide .. pencils."))
         Dim left = pt(2).Left, top = pt(2).Top
         Drag(pt(2), 100, 20)
@@ -36,15 +44,12 @@ Public Class PicturesTests
         Assert.That(pt(1).Left, [Is].EqualTo(desk))
         TP.Type(tt(1), "6")
         Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
-        Assert.That(MainForm.punti.Text, [Is].EqualTo("98"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("96"))
         Assert.That(tt(1).Text, [Is].EqualTo("The desk is wide .. pencils."))
         TP.Type(tt(1), "5" & vbCr)
         Assert.That(tt(1).Text, [Is].EqualTo("The desk is wide 5 pencils."))
         Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
         Assert.That(MainForm.inizio.Text, [Is].EqualTo("Proceed"))
-        MainForm.inizio.PerformClick()
-        Assert.That(esercx, [Is].EqualTo(3))
-        Assert.That(tt(1).Text, [Is].EqualTo("The desk is wide .. pencils."))
     End Sub
 
     <Test>
@@ -130,6 +135,52 @@ Public Class PicturesTests
         Next
         Assert.That(MainForm.inizio.Text, [Is].EqualTo("End"))
         Assert.That(IO.File.ReadAllLines("voti.txt")(10), [Is].EqualTo("100"))
+    End Sub
+
+    <Test>
+    Public Sub Lesson15CarTableIsReadIntoTheCards()
+        TP.OpenLesson(15)
+        MainForm.inizio.PerformClick()
+        Assert.That(MainForm.porta_cons.Text, Does.StartWith("The IIIA teacher asked"))
+        TP.Type(tt(1), "9")
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("99"))
+        For Each box In {1, 2, 3, 4}
+            TP.Type(tt(box), Choose(box, "8", "5", "Fiat", "Alfa Romeo") & vbCr)
+        Next
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        Assert.That(MainForm.inizio.Text, [Is].EqualTo("Proceed"))
+    End Sub
+
+    <Test>
+    Public Sub Lesson19TextOnTheCardAndTheUnitsOfLength()
+        TP.OpenLesson(19)
+        MainForm.inizio.PerformClick()
+        Assert.That(MainForm.rtb.Visible, [Is].True)
+        Assert.That(MainForm.rtb.Text, Does.StartWith("To measure lengths we use the meter (m)"))
+        TP.Type(tt(1), "d")
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("97"))
+        For Each box In {1, 2, 3}
+            TP.Type(tt(box), Choose(box, "meter", "decimeter", "centimeter") & vbCr)
+        Next
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        Assert.That(MainForm.inizio.Text, [Is].EqualTo("Proceed"))
+    End Sub
+
+    <Test>
+    Public Sub Lesson50KilometerTextAndItsCards()
+        TP.OpenLesson(50)
+        MainForm.inizio.PerformClick()
+        Assert.That(MainForm.rtb.Text, Does.StartWith("To measure long distances"))
+        TP.Type(tt(1), "2")
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
+        Assert.That(MainForm.punti.Text, [Is].EqualTo("99"))
+        For Each box In {1, 2, 3}
+            TP.Type(tt(box), Choose(box, "10", "100", "1000") & vbCr)
+        Next
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        Assert.That(MainForm.inizio.Text, [Is].EqualTo("Proceed"))
     End Sub
 
     <Test>
