@@ -34,6 +34,13 @@ Public Class MainForm
     End Sub
 
 
+    ''' <summary>
+    ''' Enter on the focused Start/Continue button presses it, as Windows does (Mono does not).
+    ''' </summary>
+    Private Sub inizio_KeyDown(sender As Object, e As KeyEventArgs) Handles inizio.KeyDown
+        If e.KeyCode = Keys.Enter Then inizio.PerformClick()
+    End Sub
+
     Private Sub esatto_Click(sender As Object, e As EventArgs) Handles esatto.Click
         memorizza(True, , "inizio")
         ' The label text is converted to a number here, so conta_es and punti must always hold

@@ -76,12 +76,13 @@ Public Class FrameTests
     End Sub
 
     <Test>
-    Public Sub AFinishedTableWaitsForContinueThenShowsTheNext()
+    Public Sub AFinishedTableWaitsForContinueOrEnterThenShowsTheNext()
         StartLesson(8)
         TypeTable()
         Assert.That(MainForm.inizio.Text, [Is].EqualTo("Continue"))
         Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
-        MainForm.inizio.PerformClick()
+        ' Enter on the focused button presses it.
+        TP.KeyDown(MainForm.inizio, Keys.Enter)
         Assert.That(ne, [Is].EqualTo(2))
         Assert.That(MainForm.porta_cons.Text, [Is].EqualTo("Now try it in 40 seconds."))
         Assert.That(tt(1).Text, [Is].EqualTo("6x1="))
