@@ -93,10 +93,13 @@ Public Class MenuTests
                 If window <> "" Then Exit For
             Next
             Assert.That(window, [Is].Not.Empty, "the program's window")
-            ' The window fills the screen; Close is 99 x 28 at (700, 571) on the 800 x 600 grid.
-            Threading.Thread.Sleep(2000)
-            Run("xdotool", "mousemove --sync " & CInt(750 * rs) & " " & CInt(585 * rsh) & " click 1")
-            Assert.That(p.WaitForExit(15000), [Is].True)
+            ' The window fills the screen; Close is 99 x 28 at (700, 571) on the 800 x 600 grid. The
+            ' click is tried again while the menu may still be building.
+            For i = 1 To 10
+                Run("xdotool", "mousemove --sync " & CInt(750 * rs) & " " & CInt(585 * rsh) & " click 1")
+                If p.WaitForExit(2000) Then Exit For
+            Next
+            Assert.That(p.HasExited, [Is].True)
         End Using
     End Sub
 
