@@ -250,7 +250,7 @@ Module MeasureExercises
                     t = {"30", "60", "120", "180", "100", "300", "700", "800"}
                     ' l ties each answer to its row by position, 1 to 8.
                     Dim l As Object = {1, 2, 3, 4, 5, 6, 7, 8}
-                    Dim um As Object = {" dm", " dm", " dm", " dm", " dm", " dm", " dm", " dm"}
+                    Dim um As Object = {" dm", " dm", " dm", " dm", " cm", " cm", " cm", " cm"}
                     Dim ndecdati As Object = {2, 2, 2, 2, 2, 2, 2, 2}
                     att_scrivi_tab_mezzo_t_6(t, l, tt, um, ndecdati, True)
                 End If
@@ -260,7 +260,7 @@ Module MeasureExercises
                 ' check against different values.
                 Dim t As Object = {"30", "60", "120", "180", "100", "300", "700", "800"}
                 Dim l1 As Object = New Integer() {1, 2, 3, 4, 5, 6, 7, 8}
-                Dim um As Object = {" dm", " dm", " dm", " dm", " dm", " dm", " dm", " dm"}
+                Dim um As Object = {" dm", " dm", " dm", " dm", " cm", " cm", " cm", " cm"}
                 Dim ndecdati As Object = {2, 2, 2, 2, 2, 2, 2, 2}
                 att_scrivi_tab_mezzo_t_6(
                         t,
@@ -358,7 +358,7 @@ Module MeasureExercises
                     ' Decimetres to centimetres multiply by 10, e.g. 65 dm gives 650.
                     t = {"30", "60", "120", "180", "250", "360", "400", "650"}
                     Dim l As Object = {1, 2, 3, 4, 5, 6, 7, 8}
-                    Dim um As Object = {" dm", " dm", " dm", " dm", " dm", " dm", " dm", " dm"}
+                    Dim um As Object = {" cm", " cm", " cm", " cm", " cm", " cm", " cm", " cm"}
                     Dim ndecdati As Object = {2, 2, 2, 2, 2, 2, 2, 2}
                     att_scrivi_tab_mezzo_t_6(t, l, tt, um, ndecdati, True)
                 End If
@@ -367,7 +367,7 @@ Module MeasureExercises
                 ' Must match the setup answer list entry by entry.
                 Dim t As Object = {"30", "60", "120", "180", "250", "360", "400", "650"}
                 Dim l1 As Object = New Integer() {1, 2, 3, 4, 5, 6, 7, 8}
-                Dim um As Object = {" dm", " dm", " dm", " dm", " dm", " dm", " dm", " dm"}
+                Dim um As Object = {" cm", " cm", " cm", " cm", " cm", " cm", " cm", " cm"}
                 Dim ndecdati As Object = {2, 2, 2, 2, 2, 2, 2, 2}
                 att_scrivi_tab_mezzo_t_6(
                         t,
