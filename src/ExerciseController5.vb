@@ -547,7 +547,7 @@ Module ExerciseController5
         eserc(1) = 4
         eserc(2) = 5
         eserc(3) = 5
-        eserc(4) = 4
+        eserc(4) = 5
 
         eserc(5) = 0
         eserc(6) = 0

@@ -130,7 +130,7 @@ Module ExerciseRunner18
                                 ' typed in card 1. The pupil can then read 285 when writing the
                                 ' second operation.
                                 t2_t(1).Text = "160 + 125 = 285"
-                                p_cons1("Write the first operation without the result in the first white card, then press 'Enter'.")
+                                p_cons1("Write the second operation without the result in the second white card, then press 'Enter'.")
                                 ' Only one order is listed because 500 - 285 and 285 - 500 are not
                                 ' the same operation. The 2 targets the second white card.
                                 attiva_scrivi.att_scrivi_etich_mult_t2_3({"500-285", "500-285="}, 2, True)
