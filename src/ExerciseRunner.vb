@@ -205,7 +205,7 @@ Module ExerciseRunner
                             Dim testo As String, sott As String
 
 
-                            testo = "Come si legge il numero rappresentato sull'abaco? Scegli una delle 3 risposte scritte in fondo (per 8 volte)."
+                            testo = "How is the number on the abacus read? Choose one of the 3 answers written at the bottom (8 times)."
                             sott = ""
                             If ne = 1 Then p_cons8(testo, 80, 16, 12, 0, True, sott, 2)
 

@@ -250,7 +250,7 @@ Module ScreenSetup
         If MainForm.inizio.Text = "Continue" Then d = vbLf &
                 "       Press the 'Continue' button."
 
-        If MainForm.inizio.Text = "Proceed" Then d = vbLf & "he exercise is finished, " &
+        If MainForm.inizio.Text = "Proceed" Then d = vbLf & "The exercise is finished, " &
                                              "press the 'Proceed' button."
         If MainForm.inizio.Text = "End" Then
             d = "The exercise is finished, press the 'Return' button."
