@@ -545,7 +545,7 @@ Module MathExerciseSet
                             n38 = 5
                             n39 = 6
                             p_operaz(400, 400, 30, 30, n38, n39, n6, n23, n24, n25, n26, n31, n37, n36)
-                            n5 = "Scrivi il risultato"
+                            n5 = "Write the result"
                             ' The first six entries fill the grid cells built above, in the same
                             ' order. The last two are the result on row 4: the 6 of 26 at position
                             ' 3 comes before the 2 at position 2.
@@ -560,7 +560,7 @@ Module MathExerciseSet
                         End If
                     Case Is > 1
                         Dim n5
-                        n5 = "Scrivi il risultato"
+                        n5 = "Write the result"
                         Dim n6 = {"3", "8", "-", "1", "2", "=", "6", "2"}
                         Dim n23 = {2, 3, 4, 2, 3, 4, 3, 2}
                         'n24'CHIAVE PER ORDINE CASELLE = RIGHE
