@@ -18,6 +18,8 @@ Module prep_rtbox
         ' it, so "f.i.n.e.4" does not stop at an earlier "f.i.n.e.41".
         Dim p_i = MainForm.rtbm.Find(segno_inizio) + Len(segno_inizio) + 1
         Dim p_f = MainForm.rtbm.Find(segno_fine, p_i, RichTextBoxFinds.None)
+        ' Under Mono Find leaves its selection behind: it is cleared before the text is selected.
+        MainForm.rtbm.SelectionLength = 0
         MainForm.rtbm.SelectionStart = p_i
         MainForm.rtbm.SelectionLength = p_f - p_i
         MainForm.rtb.Rtf = MainForm.rtbm.SelectedRtf

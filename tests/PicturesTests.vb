@@ -1,7 +1,7 @@
 Imports TP = MathExercises.TestProgram
 
 ''' <summary>
-''' Pictures, rich-text cards and label answers: lessons 10, 11, 15, 19, 32 and 50.
+''' Pictures, rich-text cards and label answers: lessons 7, 10, 11, 15, 19, 32 and 50.
 ''' </summary>
 <TestFixture>
 Public Class PicturesTests
@@ -85,6 +85,20 @@ Public Class PicturesTests
         Assert.That(t3_t(2).Text, [Is].EqualTo("6+7=13"))
         Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
         Assert.That(MainForm.inizio.Text, [Is].EqualTo("Proceed"))
+    End Sub
+
+    ''' <summary>
+    ''' The problem of lesson 7's exercise 3 comes right after exercise 2's: each shows its own text.
+    ''' </summary>
+    <Test>
+    Public Sub Lesson7ProblemCardsShowTheirTextOneAfterTheOther()
+        StartExercise(7, 2)
+        Assert.That(MainForm.rtb.Text.Trim(), [Is].EqualTo("Luca has 78 football stickers. He gives 24 of them to his cousin." &
+                                                           vbLf & "How many football stickers is Luca left with?"))
+        TP.Click(MainForm.conta_es)
+        Assert.That(esercx, [Is].EqualTo(3))
+        Assert.That(MainForm.rtb.Text.Trim(), [Is].EqualTo("In a basket there are 15 apples. Grandma puts in 8 more apples." &
+                                                           vbLf & "How many apples are there in the basket now?"))
     End Sub
 
     <Test>
