@@ -238,9 +238,8 @@ Module attiva_blocch_abaco_carte
             If oggetto = "inizio" Then fine()
             Return
         End If
-        If oggetto <> "ok" Or azione <> "keydown" Then Return
-        If memorizza(, , , , , , , , , , , , , , , True) <> Keys.Enter Then
-            errore()
+        If Not invio_ok(oggetto, azione) Then
+            If oggetto = "ok" And azione = "keydown" Then errore()
             Return
         End If
         For k = 1 To UBound(prep_carte.codici_carte)

@@ -31,8 +31,8 @@ Public Class CardsTests
     End Sub
 
     ''' <summary>
-    ''' Enter moves each card to its new place and deals it face down; another key is an error and
-    ''' moves nothing.
+    ''' Enter (under Mono the click of the focused ok button) moves each card to its new place and
+    ''' deals it face down; another key is an error and moves nothing.
     ''' </summary>
     <Test>
     Public Sub EnterShufflesTheCardsFaceDown()
@@ -41,7 +41,7 @@ Public Class CardsTests
         TP.KeyDown(MainForm.ok, Keys.A)
         Assert.That(MainForm.val.Text, [Is].EqualTo("Wrong"))
         Assert.That(pt(1).Left, [Is].EqualTo(lefts(0)))
-        TP.KeyDown(MainForm.ok, Keys.Enter)
+        MainForm.ok.PerformClick()
         ' Places 1, 2, 3, 4 go to 4, 3, 2, 1.
         Assert.That({pt(1).Left, pt(2).Left, pt(3).Left, pt(4).Left}, [Is].EqualTo({lefts(3), lefts(2), lefts(1), lefts(0)}))
         Assert.That(pt(1).Image, [Is].Null)
