@@ -61,10 +61,10 @@ Module GeneralHelpers
     End Function
 
     ''' <summary>
-    ''' Positions of a grid of righe rows and colonne columns, row by row: calc_posx gives each
-    ''' cell's left, start plus its column times passo.
+    ''' Positions of a grid of righe rows (five when not given, a column of five) and colonne
+    ''' columns, row by row: calc_posx gives each cell's left, start plus its column times passo.
     ''' </summary>
-    Public Function calc_posx(ByVal inizio, ByVal passo, Optional ByVal righe = 10, Optional ByVal colonne = 1) As Object
+    Public Function calc_posx(ByVal inizio, ByVal passo, Optional ByVal righe = 5, Optional ByVal colonne = 1) As Object
         Dim pos(righe * colonne - 1) As Object
         For r = 0 To righe - 1
             For c = 0 To colonne - 1
@@ -77,7 +77,7 @@ Module GeneralHelpers
     ''' <summary>
     ''' The tops of the same grid as calc_posx: start plus each cell's row times passo.
     ''' </summary>
-    Public Function calc_posy(ByVal inizio, ByVal passo, Optional ByVal righe = 10, Optional ByVal colonne = 1) As Object
+    Public Function calc_posy(ByVal inizio, ByVal passo, Optional ByVal righe = 5, Optional ByVal colonne = 1) As Object
         Dim pos(righe * colonne - 1) As Object
         For r = 0 To righe - 1
             For c = 0 To colonne - 1

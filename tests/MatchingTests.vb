@@ -96,6 +96,17 @@ Public Class MatchingTests
         Assert.That(pictures(0).Right, [Is].LessThan(300 * rs))
     End Sub
 
+    ''' <summary>
+    ''' Lesson 9's exercise 2: five sentences to complete beside five pencils, one card each.
+    ''' </summary>
+    <Test>
+    Public Sub Lesson9SentencesAreFiveCardsBesideFivePencils()
+        StartLesson(9, 2)
+        Assert.That(Enumerable.Range(1, UBound(tt)).Count(Function(i) tt(i) IsNot Nothing AndAlso tt(i).Visible), [Is].EqualTo(5))
+        Assert.That(Enumerable.Range(1, UBound(pt)).Count(Function(i) pt(i) IsNot Nothing AndAlso pt(i).Visible), [Is].EqualTo(5))
+        Assert.That(tt(5).Bottom, [Is].LessThan(MainForm.ClientSize.Height))
+    End Sub
+
     <Test>
     Public Sub Lesson20JoinsTheUnitsWithTheirSymbols()
         StartLesson(20)
