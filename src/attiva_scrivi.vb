@@ -49,7 +49,8 @@ Module attiva_scrivi
     End Sub
 
     ''' <summary>
-    ''' Registers the table when its screen has just been drawn, and gives the first box the focus.
+    ''' Registers the table when its screen has just been drawn, enables its boxes (one may have
+    ''' been left shut) and gives the first box the focus.
     ''' Without dopo, an answer goes after the box's text.
     ''' </summary>
     Private Sub prepara_tab(ByVal risposte, ByVal numeri, ByVal scatole, ByVal dopo, ByVal spazi, ByVal invio)
@@ -62,6 +63,7 @@ Module attiva_scrivi
         For i = 0 To n
             numeri_tab(i) = numeri(i)
             risposte_tab(i) = CStr(risposte(i))
+            scatole(numeri(i)).Enabled = True
             Dim testo As String = scatole(numeri(i)).Text
             prima_tab(i) = testo
             dopo_tab(i) = ""

@@ -262,4 +262,20 @@ Public Class AbacusBlocksTests
         Assert.That(tt(1).Text, [Is].EqualTo("3T+23O=53"))
         AssertAccepted("Proceed")
     End Sub
+
+    <Test>
+    Public Sub Lesson24MentalAdditionsAreWrittenInTheirCards()
+        StartLesson(24)
+        For i = 1 To 10
+            SkipExercise()
+        Next
+        Assert.That(tt(1).Text, [Is].EqualTo("3T + 6O ="))
+        Assert.That(tt(1).Enabled, [Is].True)
+        Dim before = Points()
+        TestProgram.Type(tt(1), "4")
+        AssertRefused(before)
+        TestProgram.Type(tt(1), "36" & vbCr)
+        Assert.That(tt(1).Text, [Is].EqualTo("3T + 6O =36"))
+        Assert.That(tt(1).BackColor, [Is].EqualTo(Color.GreenYellow))
+    End Sub
 End Class
