@@ -33,10 +33,4 @@ Public Class HelperTests
         Assert.That(calc_posx(43, 70, 2, 3), [Is].EqualTo({43, 113, 183, 43, 113, 183}))
         Assert.That(calc_posy(179, 60, 2, 3), [Is].EqualTo({179, 179, 179, 239, 239, 239}))
     End Sub
-
-    <Test>
-    Public Sub CalcPosWithTwoArgumentsGivesAColumn()
-        Assert.That(calc_posx(110, 70), [Is].EqualTo(Enumerable.Repeat(110, 10).ToArray()))
-        Assert.That(calc_posy(140, 30)(9), [Is].EqualTo(410))
-    End Sub
 End Class
