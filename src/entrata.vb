@@ -220,6 +220,12 @@ Module entrata
     ''' Hands the return action to whichever screen n_intervento currently selects.
     ''' </summary>
     Public Sub ritorno()
+        ' A lesson's item is built when "inizio" reaches its first step: while the child answers
+        ' it the button is empty and shut, and p_inizio gives it back when the item is done.
+        If n_intervento > 0 And sotto_es = 1 And memorizza(, , , , , , , , , , , True) = "inizio" Then
+            MainForm.inizio.Text = ""
+            MainForm.inizio.Enabled = False
+        End If
         ' This table must map each value to the same module as the table in comincia. Otherwise
         ' returning from a screen would call ritorno_int on a module other than the one prep_int
         ' set up. A value with no case does nothing.

@@ -2,6 +2,8 @@
 ''' The instruction bar (porta_cons) at the top of a lesson and the explanation (t_spieg) at its side.
 ''' </summary>
 Module prep_cons
+    ' The instruction in the bar, without the text p_cons2 adds after it.
+    Private consegna_attuale As Object = ""
 
     ''' <summary>
     ''' Shows an instruction: consegna in the bar, alt high, in a font of car points, indented by
@@ -15,6 +17,7 @@ Module prep_cons
         MainForm.porta_cons.Font = New Font("arial", car * rsh, FontStyle.Bold)
         MainForm.porta_cons.Padding = New Padding(rientro * rs, 0, 0, 0)
         MainForm.porta_cons.Text = consegna
+        consegna_attuale = consegna
         MainForm.porta_cons.Visible = True
         MainForm.porta_cons.BringToFront()
         If scorri = True Then
@@ -31,15 +34,17 @@ Module prep_cons
     ''' </summary>
     Public Sub p_cons1(ByVal consegna)
         MainForm.porta_cons.Text = consegna
+        consegna_attuale = consegna
         MainForm.porta_cons.Visible = True
     End Sub
 
     ''' <summary>
-    ''' modo 1 puts testo in the bar in place of the instruction, modo 2 adds it after it.
+    ''' modo 1 puts testo in the bar in place of the instruction, modo 2 puts it after the
+    ''' instruction, in place of what an earlier call put there.
     ''' </summary>
     Public Sub p_cons2(ByVal testo, ByVal modo)
         If modo = 2 Then
-            MainForm.porta_cons.Text = MainForm.porta_cons.Text & testo
+            MainForm.porta_cons.Text = consegna_attuale & " " & testo
         Else
             MainForm.porta_cons.Text = testo
         End If

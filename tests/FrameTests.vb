@@ -88,6 +88,22 @@ Public Class FrameTests
         Assert.That(tt(1).Text, [Is].EqualTo("6x1="))
     End Sub
 
+    ''' <summary>
+    ''' While an item is answered the button is empty and shut; when it is done it says Continue.
+    ''' </summary>
+    <Test>
+    Public Sub TheButtonIsShutWhileAnItemIsAnswered()
+        StartLesson(8)
+        Assert.That(MainForm.inizio.Text, [Is].EqualTo(""))
+        Assert.That(MainForm.inizio.Enabled, [Is].False)
+        TypeTable()
+        Assert.That(MainForm.inizio.Text, [Is].EqualTo("Continue"))
+        Assert.That(MainForm.inizio.Enabled, [Is].True)
+        MainForm.inizio.PerformClick()
+        Assert.That(ne, [Is].EqualTo(2))
+        Assert.That(MainForm.inizio.Enabled, [Is].False)
+    End Sub
+
     <Test>
     Public Sub ExactMovesToTheNextItemForFivePoints()
         StartLesson(8)
@@ -126,5 +142,8 @@ Public Class FrameTests
         Next
         Assert.That(MainForm.inizio.Text, [Is].EqualTo("End"))
         Assert.That(IO.File.ReadAllLines("voti.txt")(7), [Is].EqualTo("100"))
+        ' The closing message stands once, after the instruction.
+        Assert.That(MainForm.porta_cons.Text, Does.EndWith(" The exercise is finished, press the 'Return' button."))
+        Assert.That(Split(MainForm.porta_cons.Text, "The exercise is finished").Length, [Is].EqualTo(2))
     End Sub
 End Class
