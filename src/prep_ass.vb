@@ -15,20 +15,28 @@ Module prep_ass
         disponi(l, alt, larg, x, y, 0)
         l.Text = testo
         ' A text too long for its card is written smaller, on as many lines as the card holds.
-        Dim punti = car * rsh
-        Using g = l.CreateGraphics()
-            Do
-                l.Font = New Font("arial", punti, FontStyle.Bold)
-                If g.MeasureString(testo, l.Font, l.Width - 4).Height <= l.Height - 4 Or punti <= 6 Then Exit Do
-                punti = punti - 1
-            Loop
-        End Using
+        adatta(l, testo, car, 4)
         l.TextAlign = ContentAlignment.MiddleCenter
         l.BorderStyle = BorderStyle.FixedSingle
         l.BackColor = sfondo
         l.ForeColor = Color.Black
         Return k
     End Function
+
+    ''' <summary>
+    ''' Gives l a bold font of car points or, if testo does not fit in l less margine pixels of
+    ''' width and of height, a smaller one until it fits, on as many lines as l holds.
+    ''' </summary>
+    Public Sub adatta(ByVal l, ByVal testo, ByVal car, ByVal margine)
+        Dim punti = car * rsh
+        Using g = l.CreateGraphics()
+            Do
+                l.Font = New Font("arial", punti, FontStyle.Bold)
+                If g.MeasureString(testo, l.Font, l.Width - margine).Height <= l.Height - margine Or punti <= 6 Then Exit Do
+                punti = punti - 1
+            Loop
+        End Using
+    End Sub
 
     ''' <summary>
     ''' Two columns of cards, one row every passo from the top y: testi_sx at x_sx, larg_sx wide,

@@ -27,7 +27,9 @@ Module prep_operaz
                 q.ForeColor = Color.Blue
                 q.BorderStyle = BorderStyle.FixedSingle
                 q.TextAlign = ContentAlignment.MiddleCenter
-                q.Font = New Font("arial", car * rsh, FontStyle.Bold)
+                ' A digit taller than the square is written smaller: Mono draws no text in a label
+                ' whose line is taller than the label within its border.
+                prep_ass.adatta(q, "0", car, 2)
             Next
         Next
         For i = 0 To UBound(testi)

@@ -289,6 +289,22 @@ Public Class OperationsTests
     End Sub
 
     <Test>
+    Public Sub Lesson41GridOfExercise3HasEveryDigitFitInItsSquare()
+        StartLesson(41)
+        TP.Click(MainForm.conta_es)
+        TP.Click(MainForm.conta_es)
+        Assert.That(Square(2, 2, 5).Text & Square(3, 2, 5).Text & Square(4, 2, 5).Text, [Is].EqualTo("53-"))
+        ' Mono draws no text whose line is taller than the square within its border; the empty
+        ' squares wait for a typed digit.
+        For i = 1 To 25
+            Using g = op_t(i).CreateGraphics()
+                Dim alta = g.MeasureString(If(op_t(i).Text = "", "0", op_t(i).Text), op_t(i).Font, op_t(i).Width - 2).Height
+                Assert.That(alta, [Is].LessThanOrEqualTo(op_t(i).Height - 2), "square " & i)
+            End Using
+        Next
+    End Sub
+
+    <Test>
     Public Sub Lesson46AnswerCardNeedsTheWholeNumberBeforeEnter()
         StartLesson(46)
         GoOn()
