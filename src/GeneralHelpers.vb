@@ -8,6 +8,8 @@ Module GeneralHelpers
     Private usati As New Dictionary(Of String, Integer)
     ' Points a wrong answer costs, set with each instruction by prep_cons.p_cons8.
     Public punti_errore As Object = 1
+    ' The val label's colour in the designer, given back when its answer is cleared.
+    Private ReadOnly val_vuoto As Color = Color.FromArgb(255, 255, 128)
 
     ''' <summary>
     ''' The primary screen's size in pixels: 0 the width, 1 the height.
@@ -97,6 +99,10 @@ Module GeneralHelpers
                     gruppo(i).Visible = False
                     gruppo(i).Enabled = True
                     If TypeOf gruppo(i) Is PictureBox Then gruppo(i).Image = Nothing
+                    ' The look the loaders gave back: a builder sets the colours and border it needs.
+                    gruppo(i).ResetBackColor()
+                    gruppo(i).ResetForeColor()
+                    If Not TypeOf gruppo(i) Is TextBoxBase And Not TypeOf gruppo(i) Is Button Then gruppo(i).BorderStyle = BorderStyle.None
                     If TypeOf gruppo(i) Is TextBoxBase Or TypeOf gruppo(i) Is Label Or TypeOf gruppo(i) Is Button Then gruppo(i).Text = ""
                 End If
             Next
@@ -113,6 +119,8 @@ Module GeneralHelpers
     ''' </summary>
     Public Sub scarica_tutto()
         scarica_es()
+        MainForm.curs.Visible = False
+        MainForm.val.BackColor = val_vuoto
         For Each c As Control In New Control() {MainForm.rit, MainForm.punti, MainForm.inizio, MainForm.esatto, MainForm.val, MainForm.esercit, MainForm.conta_es, MainForm.spieg, MainForm.t_spieg, MainForm.porta_cons, MainForm.ok, MainForm.stampa, MainForm.anteprima}
             c.Visible = False
         Next
@@ -175,7 +183,7 @@ Module GeneralHelpers
         sotto_es = 1
         sotto_sotto_es = 1
         MainForm.val.Text = ""
-        MainForm.val.BackColor = Color.Transparent
+        MainForm.val.BackColor = val_vuoto
         memorizza(True, , "inizio")
         entrata.ritorno()
     End Sub

@@ -131,6 +131,28 @@ Public Class FrameTests
         Assert.That(MainForm.inizio.Visible, [Is].False)
     End Sub
 
+    ''' <summary>
+    ''' Return gives the reused controls back: lesson 45's dark-red bordered cards do not colour
+    ''' the lesson screen's picture, and a grid left in the middle takes its cursor with it.
+    ''' </summary>
+    <Test>
+    Public Sub ReturnTakesTheLessonsLookAndCursorAway()
+        TP.OpenLesson(45)
+        MainForm.inizio.PerformClick()
+        MainForm.ok.PerformClick()
+        Assert.That(pt(1).BackColor, [Is].EqualTo(Color.DarkRed))
+        MainForm.rit.PerformClick()
+        Assert.That(pt(1).Visible, [Is].True)
+        Assert.That(pt(1).BackColor, [Is].EqualTo(MainForm.BackColor))
+        Assert.That(pt(1).BorderStyle, [Is].EqualTo(BorderStyle.None))
+        TP.OpenLesson(12)
+        esercx = 9
+        MainForm.inizio.PerformClick()
+        Assert.That(MainForm.curs.Visible, [Is].True)
+        MainForm.rit.PerformClick()
+        Assert.That(MainForm.curs.Visible, [Is].False)
+    End Sub
+
     <Test>
     Public Sub TheScoreAtTheEndIsTheLessonsGrade()
         If IO.File.Exists("voti.txt") Then IO.File.Delete("voti.txt")
