@@ -530,6 +530,8 @@ Module ExerciseScreens
 
                     Dim testo1 As Object = "Measure the length of the candy and complete the second card."
 
+                    p_cons1(testo1)
+
                     att_scrivi_etich_mezzo_t_att_sposta_im("3", tt(2), " centimeters long.", 2, {1, 2}, True)
                 End If
             ElseIf sotto_es > 1 Then
@@ -646,6 +648,8 @@ Module ExerciseScreens
                 If ret = "inizio" Then
                     '--------------------------------SPIEGAZIONE CONTENUTO ESERCIZIO
                     Dim testo1 As Object = "Measure the height of the orange liquid and complete the second card."
+
+                    p_cons1(testo1)
 
                     att_scrivi_etich_mezzo_t_att_sposta_im("8", tt(2), " centimeters high.", 2, {1}, True)
                 End If

@@ -183,6 +183,17 @@ Public Class PicturesTests
     End Sub
 
     <Test>
+    Public Sub Lesson19SecondCardShowsItsOwnInstruction()
+        TP.OpenLesson(19)
+        esercx = 6
+        MainForm.inizio.PerformClick()
+        TP.Type(tt(1), "8" & vbCr)
+        Assert.That(MainForm.val.Text, [Is].EqualTo("Right"))
+        MainForm.inizio.PerformClick()
+        Assert.That(MainForm.porta_cons.Text, [Is].EqualTo("Measure the length of the candy and complete the second card."))
+    End Sub
+
+    <Test>
     Public Sub Lesson50KilometerTextAndItsCards()
         TP.OpenLesson(50)
         MainForm.inizio.PerformClick()
