@@ -449,7 +449,7 @@ Module AbacusExerciseRunner
 
                         End If
                     Case Is > 1
-                        Call att_abaco_mod_ok2(num, 3, 0, True)
+                        Call att_abaco_mod_ok2(num, 4, 0, True)
                 End Select
 
         End Select
@@ -1234,7 +1234,7 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"4"}
                         Dim tcol1 As Object = New Integer() {5}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
@@ -1397,7 +1397,7 @@ Module AbacusExerciseRunner
                             Call att_abaco_mod_ok2(num, 4, 0, True)
                         End If
                     Case Is > 1
-                        Call att_abaco_mod_ok2(num, 3, 0, True)
+                        Call att_abaco_mod_ok2(num, 4, 0, True)
                 End Select
 
             Case 9
@@ -1607,7 +1607,7 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"4"}
                         Dim tcol1 As Object = New Integer() {5}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
@@ -1770,7 +1770,7 @@ Module AbacusExerciseRunner
                             Call att_abaco_mod_ok2(num, 4, 0, True)
                         End If
                     Case Is > 1
-                        Call att_abaco_mod_ok2(num, 3, 0, True)
+                        Call att_abaco_mod_ok2(num, 4, 0, True)
                 End Select
 
             Case 9
