@@ -99,6 +99,8 @@ Module AngleExercises
                                     ' degrees clockwise from the x-axis, so a start of -27 and a
                                     ' sweep of 54 cover the wedge between the two sides.
                                     g.FillPie(d, CSng(x - s1), CSng(b - s1), CSng(s1 * 2), CSng(s1 * 2), -27, 54)
+                                    d.Dispose()
+                                    g.Dispose()
                                     esatto()
                                     p_inizio(5, True)
                                 End If
@@ -221,6 +223,8 @@ Module AngleExercises
                                     d = New SolidBrush(Color.GreenYellow)
 
                                     g.FillPie(d, CSng(x - s1), CSng(b - s1), CSng(s1 * 2), CSng(s1 * 2), CSng(y_a), CSng(bas))
+                                    d.Dispose()
+                                    g.Dispose()
 
                                     esatto()
                                     ' The number passed is 4, the Case that waits for "inizio" and
@@ -445,6 +449,7 @@ Module AngleExercises
 
                         Dim a19, b19, d19, h19, g19, b100, g1_1, a2_2, val_2, r
                         Dim mu, no
+                        mu = Color.Magenta : no = Color.Black
 
                         a19 = {120, 480, 240, 360}
                         b19 = {230, 230, 290, 290}
@@ -520,6 +525,7 @@ Module AngleExercises
                     Case 2, 3
                         Dim a19, b19, d19, h19, g19, b100, g1_1, a2_2, val_2
                         Dim mu, no
+                        mu = Color.Magenta : no = Color.Black
 
                         a19 = {120, 240}
                         b19 = {230, 290}
@@ -595,6 +601,7 @@ Module AngleExercises
                     Case 2, 3
                         Dim a19, b19, d19, h19, g19, b100, g1_1, a2_2, val_2
                         Dim mu, no
+                        mu = Color.Magenta : no = Color.Black
 
                         a19 = {400, 210}
                         b19 = {210, 320}
@@ -672,6 +679,7 @@ Module AngleExercises
                     Case 2, 3
                         Dim a19, b19, d19, h19, g19, b100, g1_1, a2_2, val_2
                         Dim mu, no
+                        mu = Color.Magenta : no = Color.Black
 
                         a19 = {460}
                         b19 = {270}
@@ -792,6 +800,8 @@ Module AngleExercises
                                     g.FillPie(d, CSng(x - s1), CSng(b - s1), CSng(s1 * 2), CSng(s1 * 2), CSng(y_a), CSng(bas))
 
                                     esatto()
+                                    d.Dispose()
+                                    g.Dispose()
                                     p_inizio(4, True)
                                 End If
                                 If val_check <> True Then
@@ -907,6 +917,8 @@ Module AngleExercises
                                     g.FillPie(d, CSng(x - s1), CSng(b - s1), CSng(s1 * 2), CSng(s1 * 2), CSng(y_a), CSng(bas))
 
                                     esatto()
+                                    d.Dispose()
+                                    g.Dispose()
                                     p_inizio(4, True)
                                 End If
                                 If val_check <> True Then
@@ -1029,6 +1041,8 @@ Module AngleExercises
                                     g.FillPie(d, CSng(x - s1), CSng(b - s1), CSng(s1 * 2), CSng(s1 * 2), CSng(y_a), CSng(bas))
 
                                     esatto()
+                                    d.Dispose()
+                                    g.Dispose()
                                     p_inizio(4, True)
                                 End If
                                 If val_check <> True Then
