@@ -74,7 +74,7 @@ Module BoundaryLesson
 
                 End If
             ElseIf sotto_es > 1 Then
-                attiva.att_ass_l2({2, 5, 3, 4, 6, 1})
+                attiva.att_ass_l2({2, 3, 1})
             End If
 
         End If
