@@ -286,7 +286,7 @@ Module ExerciseController2
                             t3_t(1).Visible = False : att_risposta_im(2, False)
                         End If
                     Case Is > 1
-                        att_risposta_im(1, True)
+                        att_risposta_im(2, True)
                 End Select
             Case 2
                 Select Case sotto_es
