@@ -414,7 +414,7 @@ Module ExerciseController3
                                 att_operaz({"6", "6"}, {3, 2}, {4, 4}, {0}, New Object() {"Write the result"}, {0}, 6, 5, 1)
                         End Select
                     Case Is > 1
-                        att_operaz({"6", "6"}, {3, 2}, {4, 4}, {0}, New Object() {"Write the result"}, {0}, 5, 5, 1)
+                        att_operaz({"6", "6"}, {3, 2}, {4, 4}, {0}, New Object() {"Write the result"}, {0}, 6, 5, 1)
                 End Select
             Case Is = 4
                 Select Case sotto_es
