@@ -156,7 +156,7 @@ Module ExerciseController6
                             att_risposte_settori_circ(a1, a2, a3, b1, b2, b3, raggio, colore1, colore2, bordo1, con_lati)
                         End If
                     Case Is > 1
-                        Dim p1In, p2In, p3In, p4In, p5In, ap1In, ap2In, ap3In, ap4In, ap5In
+                        Dim p1In = 75, p2In = 155, p3In = 275, p4In = 375, p5In = 220, ap1In = 200, ap2In = 50, ap3In = 175, ap4In = 200, ap5In = 300
                         Dim c1, c2, c3, d1, d2, d3, raggio, colore1, colore2, bordo1, con_lati
                         c1 = {p1In, p2In, p3In, p4In, p5In, p1In, p2In}
                         c2 = {p2In, p3In, p4In, p5In, p1In, p2In, p3In}
@@ -217,7 +217,7 @@ Module ExerciseController6
                             att_risposte_settori_circ(a1, a2, a3, b1, b2, b3, raggio, colore1, colore2, bordo1, con_lati)
                         End If
                     Case Is > 1
-                        Dim p1In, p2In, p3In, p4In, p5In, p6In, p7In, ap1In, ap2In, ap3In, ap4In, ap5In, ap6In, ap7In
+                        Dim p1In = 125, p2In = 100, p3In = 175, p4In = 250, p5In = 325, p6In = 450, p7In = 450, ap1In = 200, ap2In = 10, ap3In = 125, ap4In = 10, ap5In = 125, ap6In = 10, ap7In = 325
                         Dim c1, c2, c3, d1, d2, d3, raggio, colore1, colore2, bordo1, con_lati
                         c1 = {p1In, p2In, p3In, p4In, p5In, p6In, p7In, p1In, p2In}
                         c2 = {p2In, p3In, p4In, p5In, p6In, p7In, p1In, p2In, p3In}
