@@ -185,15 +185,15 @@ Module ExerciseController8
         MainForm.sfondo.Enabled = False
         Dim nf As String
         nf = "voti.txt"
-        ' The file is read from the working directory and must hold at least 60 lines, or the
-        ' loops below fail. Line a fills pagella2(a) and cell a+1.
+        ' The file is read from the working directory; up to its first 60 lines are used. Line a
+        ' fills pagella2(a) and cell a+1.
         If IO.File.Exists(nf) Then
             Dim myPhrase() As String
             myPhrase = IO.File.ReadAllLines(nf)
-            For a = 0 To 59
+            For a = 0 To Math.Min(59, myPhrase.Length - 1)
                 pagella2(a) = myPhrase(a)
             Next
-            For a = 0 To 59
+            For a = 0 To Math.Min(59, myPhrase.Length - 1)
                 lt(a + 1).text = myPhrase(a)
             Next
         End If

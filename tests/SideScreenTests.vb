@@ -101,6 +101,10 @@ Public Class SideScreenTests
             Assert.That(lt(61).Visible, [Is].False)
             TP.Click(ct(1))
             Assert.That(n_intervento, [Is].EqualTo(-1))
+            ' A grade file shorter than the 60 lessons opens too.
+            IO.File.WriteAllLines("voti.txt", {"", "", "", "", "", "", "", "88"})
+            TP.Click(ct(63))
+            Assert.That({lt(8).Text, lt(12).Text}, [Is].EqualTo({"88", ""}))
         Finally
             IO.File.Delete("voti.txt")
         End Try
