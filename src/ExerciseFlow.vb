@@ -49,7 +49,7 @@ Module ExerciseFlow
 
                     ' Later sub-steps only re-arm the answer check and leave the screen as it is.
                     Case Is > 1
-                        att_risposta_im(30, True)
+                        att_risposta_im(Choose(ne, 30, 29, 28), True)
                 End Select
         End Select
 
@@ -239,8 +239,8 @@ Module ExerciseFlow
 #Region "Operazione 1"
 
     Private Sub esercizio05()
-        ' Reset to 0 on every call. memo_a is set only in the setup branch.
-        Dim memo_a As Integer = 0
+        ' Kept between calls. memo_a is set only in the setup branch.
+        Static memo_a As Integer = 0
 
         Select Case ne
             Case 1, 2, 3, 4
