@@ -162,7 +162,7 @@ Module ExerciseFlow4
                         End Select
 
                     Case Is > 1
-                        att_risposte_c({1, 2, 1}, False)
+                        att_risposte_c({1, 4, 5, 8, 9, 12, 13}, True)
 
                 End Select
 
@@ -224,7 +224,7 @@ Module ExerciseFlow4
                         End Select
 
                     Case Is > 1
-                        att_ass_l2({2, 5, 3, 4, 6, 1})
+                        att_ass_l2({4, 1, 3, 5, 2})
 
                 End Select
 
@@ -315,7 +315,7 @@ Module ExerciseFlow4
                         End Select
 
                     Case Is > 1
-                        att_risposte_c({1, 4, 5, 8, 9, 12, 13}, True)
+                        att_risposte_c({1}, True)
                 End Select
 
         End Select
@@ -335,7 +335,7 @@ Module ExerciseFlow4
                         Dim r = memorizza(, , , , , , , , , , , True)
                         Select Case r
                             Case "inizio"
-                                Dim scr1 = "Remembering that one decameter is equal to 10 m, complete the following equivalences. (The first one is already solved.)"
+                                Dim scr1 = "Remembering that one hectometer is equal to 100 m, complete the following equivalences. (The first one is already solved.)"
 
                                 Dim s9 = prep_testo.spieg_scrivi_tab_mezzo_t_6
                                 p_cons8(scr1, 110, 18, 10, 1, True, s9, 1)
@@ -485,7 +485,7 @@ Module ExerciseFlow4
                         End Select
 
                     Case Is > 1
-                        att_risposte_c({1, 4, 5, 8, 9, 12, 13}, True)
+                        att_risposte_c({1}, True)
                 End Select
 
         End Select

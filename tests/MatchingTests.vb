@@ -154,6 +154,9 @@ Public Class MatchingTests
         AssertRefused("97")
         JoinAll({"decimeter =", "hectometer =", "meter =", "centimeter =", "decameter ="}, {"dm", "hm", "m", "cm", "dam"})
         AssertAccepted("Proceed")
+        ' Exercise 5 turns hectometers into meters and says what one hectometer is.
+        StartLesson(40, 5)
+        Assert.That(MainForm.porta_cons.Text, Does.StartWith("Remembering that one hectometer is equal to 100 m,"))
     End Sub
 
     <Test>
