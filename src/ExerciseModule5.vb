@@ -220,7 +220,7 @@ Module ExerciseModule5
                                 Dim tx() As String = {"1", "2", "6", "+", "1", "3", "8", "="}
                                 Dim col() As Integer = {2, 3, 4, 5, 2, 3, 4, 5}
                                 Dim ris() As Integer = {2, 2, 2, 2, 3, 3, 3, 3}
-                                p_operaz(300, 400, 30, 30, 5, 5, tx, col, ris, {2}, {4}, {3}, 18, 1)
+                                p_operaz(300, 400, 30, 30, 5, 5, tx, col, ris, {2}, {4}, {4}, 18, 1)
 
                                 Dim tq = "Write the result"
                                 ' Three columns, units first. 6+8=14 writes 4 in column 4 and
