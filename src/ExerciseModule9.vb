@@ -63,9 +63,11 @@ Module ExerciseModule9
                             attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                         End If
                     Case Is > 1
-                        ' num is not declared in this branch, so it is not the local num or num_v
-                        ' from the Case 1 branch. Those are out of scope here.
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num, 3, 0, True)
+                        ' The local num and num_v of the Case 1 branch are out of scope here, so
+                        ' num_v is taken again from the same list of differences.
+                        Dim num_v As Object
+                        num_v = Choose(ne, 38, 0, 18, 0, 37, 0, 82, 0, 192, 0, 328, 0)
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                 End Select
             ' Even steps call neither scarica_es nor p_abaco. They add question labels and answer
             ' choices beside the abacus that is already on screen.
@@ -329,7 +331,8 @@ Module ExerciseModule9
                             attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                         End If
                     Case Is > 1
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num, 3, 0, True)
+                        Dim num_v As Object = 48
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                 End Select
             Case 3
                 Select Case sotto_es
@@ -562,7 +565,8 @@ Module ExerciseModule9
                             attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                         End If
                     Case Is > 1
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num, 3, 0, True)
+                        Dim num_v As Object = 68
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                 End Select
             Case 3
                 Select Case sotto_es
@@ -793,7 +797,8 @@ Module ExerciseModule9
                             attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                         End If
                     Case Is > 1
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num, 3, 0, True)
+                        Dim num_v As Object = 311
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                 End Select
             Case 3
                 Select Case sotto_es
@@ -1076,7 +1081,8 @@ Module ExerciseModule9
                             attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                         End If
                     Case Is > 1
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num, 3, 0, True)
+                        Dim num_v As Object = 132
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                 End Select
             Case 3
                 Select Case sotto_es
@@ -1555,7 +1561,7 @@ Module ExerciseModule9
                         Dim alt_cifra_ok(0) As Integer
                         Dim alt_cifra_no(0) As Integer
                         Dim max_cif_num_car_n As Object = 1
-                        Dim num_unita As Object = 5
+                        Dim num_unita As Object = 6
                         Dim num_numeri As Object = 5
                         attiva.att_operaz(val_exp, x_c, y_c, alt_cifra_ok, etichetta2, alt_cifra_no, num_unita, num_numeri, max_cif_num_car_n)
                 End Select
@@ -1895,7 +1901,6 @@ Module ExerciseModule9
                         Dim alt_cifra_ok(0) As Integer
                         alt_cifra_ok(0) = 1
                         Dim alt_cifra_no(0) As Integer
-                        alt_cifra_no(0) = 3
                         Dim max_cif_num_car_n As Object = 1
                         Dim num_numeri As Object = 5
                         Dim num_unita As Object = 6
