@@ -117,7 +117,7 @@ Module ExerciseRunner
                         End If
 
                     Case Is > 1
-                        att_abaco_mod_ok(num, 3, 0)
+                        att_abaco_mod_ok(Choose(ne, 1, 10, 100), 3, 0)
                 End Select
 
 
@@ -181,7 +181,7 @@ Module ExerciseRunner
                         End If
 
                     Case Is > 1
-                        att_scrivi_etich_t_3(num, False, t1_t(1))
+                        att_scrivi_etich_t_3(Choose(ne, 27, 4, 40, 32, 123, 234, 204, 503), False, t1_t(1))
 
                 End Select
 
