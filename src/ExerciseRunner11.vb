@@ -223,7 +223,7 @@ Module ExerciseRunner11
 						End Select
  
 					Case Is > 1
-						att_operaz({"4", "5"}, {3, 2}, {5, 5}, {0}, New Object() {"Write the result"}, {0}, 5, 5, 1)
+						att_operaz({"4", "5"}, {3, 2}, {5, 5}, {0}, New Object() {"Write the result"}, {0}, 5, 6, 1)
 				End Select
  
 			Case 4
@@ -301,7 +301,7 @@ Module ExerciseRunner11
 						End Select
  
 					Case Is > 1
-						att_operaz({"4", "5"}, {3, 2}, {5, 5}, {0}, New Object() {"Write the result"}, {0}, 5, 5, 1)
+						att_operaz({"4", "5"}, {3, 2}, {5, 5}, {0}, New Object() {"Write the result"}, {0}, 5, 6, 1)
 				End Select
  
 			Case 4
