@@ -388,7 +388,7 @@ Module ExerciseRunner16
                         End If
                     Case Is > 1 'prepara per la successione di operazioni'550 + 175 ='
                         Dim eventual_suono As Integer = 1
-                        Dim numero_car_aggiuntiv As Integer = 7
+                        Dim numero_car_aggiuntiv As Integer = 5
                         Dim altezza_caratt_aggiuntiv As Integer = 5
                         Dim testo_cons As String = "Write the result"
                         Dim test_iniziale() As String = {"5", "2", "7"}
