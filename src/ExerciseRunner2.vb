@@ -123,7 +123,7 @@ Module ExerciseRunner2
 
 
                     Case Is > 1
-                        att_ass_l2({2, 3, 1})
+                        att_ass_l2({2, 1, 3})
 
                 End Select
             Case 2
@@ -156,7 +156,7 @@ Module ExerciseRunner2
                                 att_ass_l2({3, 1, 2})
                         End Select
                     Case Is > 1
-                        att_ass_l2({2, 3, 1})
+                        att_ass_l2({3, 1, 2})
 
                 End Select
 
@@ -196,7 +196,7 @@ Module ExerciseRunner2
 
 
                     Case Is > 1
-                        att_ass_l2({2, 3, 1})
+                        att_ass_l2({6, 3, 5, 1, 2, 4})
 
                 End Select
         End Select
@@ -234,7 +234,7 @@ Module ExerciseRunner2
 
 
                     Case Is > 1
-                        att_ass_l2({2, 3, 1})
+                        att_ass_l2({2, 5, 3, 4, 6, 1})
 
                 End Select
         End Select
