@@ -172,7 +172,7 @@ Module ExerciseRunner4
 
                         End If
                     Case Is > 1
-                        att_risp.att_risposta_c(2, False)
+                        att_risp.att_risposta_c(1, False)
                 End Select
 
 
@@ -236,7 +236,7 @@ Module ExerciseRunner4
                             att_risp.att_risposte_c({1}, False)  'prob multipla
                         End If
                     Case Is > 1
-                        att_risp.att_risposte_c(2, False)  'prob multipla
+                        att_risp.att_risposte_c({1}, False)  'prob multipla
                 End Select
 
 
@@ -254,7 +254,7 @@ Module ExerciseRunner4
                             att_ass_im({4, 1, 3, 2, 5}, True)
                         End If
                     Case Is > 1
-                        att_ass_im({4, 1, 5, 3, 2}, True)
+                        att_ass_im({4, 1, 3, 2, 5}, True)
                 End Select
 
 
