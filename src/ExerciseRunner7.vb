@@ -411,7 +411,7 @@ Module ExerciseRunner7
                             f21 = New System.Drawing.Font("arial", 20 * rsh, FontStyle.Bold)
                             f22 = New System.Drawing.Font("arial", 20 * rsh, FontStyle.Bold)
 
-                            Dim a_font_i_b(11)
+                            Dim a_font_i_b(2 * 11 - 1)
                             ' 2 * 11 - 1 = 21 gives 22 slots, one per cell of the 11-row, 2-column
                             ' table.
                             Dim a_forecolor_i_b(2 * 11 - 1)
@@ -449,6 +449,16 @@ Module ExerciseRunner7
                             a_forecolor_i_b(19) = tr2_fore_color
                             a_forecolor_i_b(20) = tr2_fore_color
                             a_forecolor_i_b(21) = tr2_fore_color
+                            a_font_i_b(12) = f13
+                            a_font_i_b(13) = f14
+                            a_font_i_b(14) = f15
+                            a_font_i_b(15) = f16
+                            a_font_i_b(16) = f17
+                            a_font_i_b(17) = f18
+                            a_font_i_b(18) = f19
+                            a_font_i_b(19) = f20
+                            a_font_i_b(20) = f21
+                            a_font_i_b(21) = f22
 
 
                             Dim a_back_col_i_b(2 * 11 - 1)
