@@ -129,7 +129,7 @@ Module ExerciseSequence
                 Else
                 End If
             ElseIf sotto_es > 1 Then ' seconda passata eserc
-                att_risposte_c({1, 3, 4, 6, 8, 11}, False)
+                att_risposte_c({2, 4, 5, 7, 9, 12}, False)
             End If
         End If
     End Sub
