@@ -267,13 +267,13 @@ Module MathExerciseSet
                             Dim n14, n15
                             ' 12 − 4 = 8, matching "8" in part 2.
                             n9 = 8
-                            n14 = {6, 7, 8, 9, 10, 11, 12, 13, 14, 15}
+                            n14 = {6, 7, 8, 9, 10, 11, 12, 13}
                             att_spost_im_ins1_ok2(n14, n9, 1, True)
                         End If
                     Case Is > 1
                         Dim n14
                         Dim n9 = 8
-                        n14 = {6, 7, 8, 9, 10, 11, 12, 13, 14, 15}
+                        n14 = {6, 7, 8, 9, 10, 11, 12, 13}
                         att_spost_im_ins1_ok2(n14, n9, 1, True)
                 End Select
             Case 2
