@@ -435,7 +435,7 @@ Module SubtractionLesson
                             button(3) = "2" : corg(3) = 2 : corg_hr(3) = 1
                             button(4) = "5" : corg(4) = 3 : corg_hr(4) = 4
                             button(5) = "-" : corg(5) = 2 : corg_hr(5) = 4
-                            corg_p_t(0) = ""
+                            corg_p_t(0) = "" : corg_p_n(0) = 5
                             Dim col_hr_x As Integer = 7 : Dim col_mr_x As Integer = 5 : Dim orz As Integer = 1
                             att_operaz_2(button, corg, corg_hr, corg_p, corg_p_t, corg_p_n, col_hr_x, col_mr_x, orz)
                         End If
@@ -447,8 +447,8 @@ Module SubtractionLesson
                         button(3) = "2" : corg(3) = 2 : corg_hr(3) = 1
                         button(4) = "5" : corg(4) = 3 : corg_hr(4) = 4
                         button(5) = "-" : corg(5) = 2 : corg_hr(5) = 4
-                        ' In the later steps corg_p_n(0) is 5, the index of the "-" entry, paired
-                        ' with the empty text in corg_p_t(0). In step 1 it keeps the default 0.
+                        ' In every step corg_p_n(0) is 5, the index of the "-" entry, paired
+                        ' with the empty text in corg_p_t(0), as in step 1.
                         corg_p_t(0) = "" : corg_p_n(0) = 5
                         Dim col_hr_x As Integer = 7 : Dim col_mr_x As Integer = 5 : Dim orz As Integer = 1
                         att_operaz_2(button, corg, corg_hr, corg_p, corg_p_t, corg_p_n, col_hr_x, col_mr_x, orz)
