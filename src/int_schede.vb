@@ -190,9 +190,9 @@ Module int_schede
 
         Dim m
 
-        ' Each call toggles the size: below 500 * rs both controls grow by 1.35, above it they
+        ' Each call toggles the size: at or below 500 * rs both controls grow by 1.35, above it they
         ' shrink back by the same factor.
-        If st(1).width < 500 * rs Then
+        If st(1).width <= 500 * rs Then
             m = 1.35
         End If
         If st(1).width > 500 * rs Then
