@@ -261,18 +261,18 @@ Module ScreenSetup
             If System.IO.File.Exists(filename) Then
                 Dim lines = System.IO.File.ReadAllLines(filename)
                 a = 0
-                Do
+                Do While a <= 59 And a < lines.Length
                     pagella2(a) = lines(a)
                     a = a + 1
-                Loop While a <= 59
+                Loop
 
                 a = 0
 
-                Do
+                Do While a <= 59 And a < lines.Length
                     ' The labels are 1-based, so line a goes to lt(a + 1).
                     lt(a + 1).text = lines(a)
                     a = a + 1
-                Loop While a <= 59
+                Loop
 
             End If
             ' n_intervento is 1-based, so it selects line n_intervento - 1. Without the file,

@@ -155,7 +155,8 @@ Public Class FrameTests
 
     <Test>
     Public Sub TheScoreAtTheEndIsTheLessonsGrade()
-        If IO.File.Exists("voti.txt") Then IO.File.Delete("voti.txt")
+        ' A grade file shorter than the 60 lessons keeps its lines.
+        IO.File.WriteAllLines("voti.txt", {"90"})
         StartLesson(8)
         For items = 1 To 6
             TypeTable()
@@ -164,6 +165,7 @@ Public Class FrameTests
         Next
         Assert.That(MainForm.inizio.Text, [Is].EqualTo("End"))
         Assert.That(IO.File.ReadAllLines("voti.txt")(7), [Is].EqualTo("100"))
+        Assert.That(IO.File.ReadAllLines("voti.txt")(0), [Is].EqualTo("90"))
         ' The closing message stands once, after the instruction.
         Assert.That(MainForm.porta_cons.Text, Does.EndWith(" The exercise is finished, press the 'Return' button."))
         Assert.That(Split(MainForm.porta_cons.Text, "The exercise is finished").Length, [Is].EqualTo(2))
