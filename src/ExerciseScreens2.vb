@@ -56,22 +56,22 @@ Module ExerciseScreens2
                             Dim ris_backcol As Object = Color.LightCyan
                             Dim color_t As Object = {Color.Black}
                             Dim font_t As Object = {t_font, mem_font, mem_font_tilde, op_font, op_font_s, res_font}
-                            Dim w_rect As Object
+                            Dim y_rect As Object
                             Dim h_rect As Object
                             Dim x_rect As Object
-                            Dim y_rect As Object
+                            Dim w_rect As Object
                             Dim backcol As Object
                             ' The six entries of each array describe one label each, in the order
                             ' of txt_t. All of these arrays must keep the same length.
-                            y_rect = {45, 45, 100, 150, 100, 550}
+                            w_rect = {45, 45, 100, 150, 100, 550}
                             h_rect = {45, 45, 20, 40, 20, 30}
                             x_rect = {15, 280, 20, 20, 5, 5}
-                            w_rect = {150, 150, 400, 420, 500, 520}
+                            y_rect = {150, 150, 400, 420, 500, 520}
                             backcol = {circ_col, circ_col, ris_backcol, ris_col, ris_backcol, ris_col}
                             Dim txt_t As Object
                             If ne = 1 Then txt_t = {" 5", " 8", "Operation", " ", "Answer", "Compared to the children, the balls are .. fewer."}
                             If ne = 2 Then txt_t = {"10", "15", "Operation", " ", "Answer", "Compared to the toy soldiers, the hats are .. fewer."}
-                            p_t(h_rect, y_rect, txt_t, x_rect, w_rect, backcol, color_t, font_t)
+                            p_t(h_rect, w_rect, txt_t, x_rect, y_rect, backcol, color_t, font_t)
                             ' BringToFront puts these two controls at the top of their parent's
                             ' z-order, so other controls cannot cover them.
                             tt(1).BringToFront()
@@ -158,7 +158,7 @@ Module ExerciseScreens2
                             x_oper = 5
                             y_oper = 5
                             p_operaz(x, y, larg, alt, x_oper, y_oper, arri, val_ris, val_sot, lista_ris, lista_sot, fuori_sxn, n_ris_in, es_operaz)
-                            Dim h_rect, y_rect, x_rect, w_rect As Object
+                            Dim h_rect, w_rect, x_rect, y_rect As Object
                             Dim mem_col As Object = Color.Magenta
                             Dim mem_col_gr_t As Object = Color.Yellow
                             Dim sfondo_c As Object = Color.LightCyan
@@ -167,14 +167,14 @@ Module ExerciseScreens2
                             Dim color_t As Object
                             ' Four labels: the two set cards, the "Answer" heading and the answer
                             ' sentence. Keep these arrays the same length as txt_t.
-                            y_rect = {45, 45, 100, 550}
+                            w_rect = {45, 45, 100, 550}
                             h_rect = {45, 45, 20, 30}
                             x_rect = {15, 280, 5, 5}
-                            w_rect = {150, 150, 500, 520}
+                            y_rect = {150, 150, 500, 520}
                             color_t = {mem_col, mem_col, sfondo_c, mem_col_gr_t}
                             txt_t = {"42", "46", "Answer", "Compared to the girls, the teddy bears are .. fewer."}
                             font_t = {24, 24, 10, 12}
-                            p_t_7_bis(h_rect, y_rect, x_rect, w_rect, txt_t, font_t, color_t)
+                            p_t_7_bis(h_rect, w_rect, x_rect, y_rect, txt_t, font_t, color_t)
                             Dim n_par_operaz, com_a_par_operaz, n_par_ris As Object
                             Dim txt_a_par_operaz As Object = "Write the result"
                             Dim com_a_par_operaz_bis As Object = "Put a dash '-' as the result."
@@ -298,21 +298,21 @@ Module ExerciseScreens2
                             x_oper = 6
                             y_oper = 5
                             p_operaz(x, y, larg, alt, x_oper, y_oper, arri, val_ris, val_sot, lista_ris, lista_sot, fuori_sxn, n_ris_in, es_operaz)
-                            Dim h_rect, y_rect, x_rect, w_rect As Object
+                            Dim h_rect, w_rect, x_rect, y_rect As Object
                             Dim mem_col As Object = Color.Magenta
                             Dim mem_col_gr_t As Object = Color.Yellow
                             Dim sfondo_c As Object = Color.LightCyan
                             Dim txt_t As Object
                             Dim font_t As Object
                             Dim color_t As Object
-                            y_rect = {55, 55, 100, 550}
+                            w_rect = {55, 55, 100, 550}
                             h_rect = {45, 45, 20, 30}
                             x_rect = {15, 280, 5, 5}
-                            w_rect = {150, 150, 500, 520}
+                            y_rect = {150, 150, 500, 520}
                             color_t = {mem_col, mem_col, sfondo_c, mem_col_gr_t}
                             txt_t = {"136", "113", "Answer", "Compared to the boys, the girls are .. fewer."}
                             font_t = {20, 20, 10, 12}
-                            p_t_7_bis(h_rect, y_rect, x_rect, w_rect, txt_t, font_t, color_t)
+                            p_t_7_bis(h_rect, w_rect, x_rect, y_rect, txt_t, font_t, color_t)
                             Dim n_par_operaz, com_a_par_operaz, n_par_ris As Object
                             Dim txt_a_par_operaz As Object = "Write the result"
                             Dim com_a_par_operaz_bis As Object = "Put a dash '-' as the result."
