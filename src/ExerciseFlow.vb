@@ -9,12 +9,12 @@ Module ExerciseFlow
             Case 1, 2, 3
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
                         ' The question, the blocks and the answer check are built only when
                         ' memorizza returns "inizio". Other passes with sotto_es = 1 do nothing
                         ' here.
-                        If piu_vecchia = "inizio" Then
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda As String = ""
@@ -64,9 +64,9 @@ Module ExerciseFlow
             Case 1, 2, 3
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
-                        If piu_vecchia = "inizio" Then
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda2 As String = vbLf & "   How many units make up a ten?"
@@ -123,9 +123,9 @@ Module ExerciseFlow
             Case 1, 2, 3, 4, 5, 6, 7, 8
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
-                        If piu_vecchia = "inizio" Then
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda As String = "Write the number represented by the arithmetic blocks."
@@ -175,9 +175,9 @@ Module ExerciseFlow
             Case 1, 2, 3, 4, 5, 6, 7, 8
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
-                        If piu_vecchia = "inizio" Then
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda As String = "Represent the number written on the label with the arithmetic blocks (see instructions on the side)."
@@ -246,9 +246,9 @@ Module ExerciseFlow
             Case 1, 2, 3, 4
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
-                        If piu_vecchia = "inizio" Then
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda As String = "Add a UNIT, then press 'Enter', finally write the number on the tag."
@@ -325,9 +325,9 @@ Module ExerciseFlow
             Case 1, 2, 3, 4
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
-                        If piu_vecchia = "inizio" Then
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda As String = "Add a TEN, then press 'Enter', finally write the number on the card."
@@ -395,9 +395,9 @@ Module ExerciseFlow
             Case 1, 2, 3, 4
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
-                        If piu_vecchia = "inizio" Then
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda As String = "Add a HUNDRED, then press 'Enter', finally write the number on the tag."
@@ -464,9 +464,9 @@ Module ExerciseFlow
             Case 1, 2, 3, 4
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
-                        If piu_vecchia = "inizio" Then
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda As String = "Subtract a HUNDRED, then press 'Enter', finally write the number on the card."
@@ -535,9 +535,9 @@ Module ExerciseFlow
             Case 1, 2, 3, 4
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
-                        If piu_vecchia = "inizio" Then
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda As String = "Remove a TEN, then press 'Enter', finally write the number on the card."
@@ -605,9 +605,9 @@ Module ExerciseFlow
             Case 1, 2, 3, 4
                 Select Case sotto_es
                     Case 1
-                        Dim piu_vecchia = memorizza(, , , , , , , , , , , True)
-                        Dim piu_giovane = memorizza(, , , , , , , , , , , , , True)
-                        If piu_vecchia = "inizio" Then
+                        Dim oggetto = memorizza(, , , , , , , , , , , True)
+                        Dim azione = memorizza(, , , , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             scarica_es()
 
                             Dim domanda As String = "Remove a UNIT, then press 'Enter', finally write the number on the tag."
