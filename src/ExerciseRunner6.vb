@@ -312,12 +312,12 @@ Partial Module ExerciseRunner6
             Dim stato_view As Object
             stato_view = sotto_es
             If stato_view = 1 Then
-                Dim stato_view_canc, stato_view_canc_grf As Object
-                stato_view_canc = memorizza(, , , , , , , , , , , True)
-                stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
+                Dim oggetto, azione As Object
+                oggetto = memorizza(, , , , , , , , , , , True)
+                azione = memorizza(, , , , , , , , , , , , , True)
                 ' The sum is drawn only on the first sub-step and only when the stored state reads
                 ' "inizio". Later sub-steps only re-arm the answer check.
-                If stato_view_canc = "inizio" Then
+                If oggetto = "inizio" Then
                     Dim cons_stringa_testo_regola_att As Object = "Perform this addition. This addition has a tens carryover, that is, you have to change 10 ones into a ten, mentally carry it back to the tens column, and add it to the other tens."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -387,11 +387,11 @@ Partial Module ExerciseRunner6
             Dim stato_view As Object
             stato_view = sotto_es
             If stato_view = 1 Then
-                Dim stato_view_canc, stato_view_canc_grf As Object
+                Dim oggetto, azione As Object
 
-                stato_view_canc = memorizza(, , , , , , , , , , , True)
-                stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
-                If stato_view_canc = "inizio" Then
+                oggetto = memorizza(, , , , , , , , , , , True)
+                azione = memorizza(, , , , , , , , , , , , , True)
+                If oggetto = "inizio" Then
                     Dim cons_stringa_testo_regola_att As Object = "Do this addition. This addition also involves carrying a ten."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -449,10 +449,10 @@ Partial Module ExerciseRunner6
             Dim stato_view As Object
             stato_view = sotto_es
             If stato_view = 1 Then
-                Dim stato_view_canc, stato_view_canc_grf As Object
-                stato_view_canc = memorizza(, , , , , , , , , , , True)
-                stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
-                If stato_view_canc = "inizio" Then
+                Dim oggetto, azione As Object
+                oggetto = memorizza(, , , , , , , , , , , True)
+                azione = memorizza(, , , , , , , , , , , , , True)
+                If oggetto = "inizio" Then
                     Dim cons_stringa_testo_regola_att As Object = "Do this addition. In this addition there is a carry of one hundred."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -508,10 +508,10 @@ Partial Module ExerciseRunner6
             Dim stato_view As Object
             stato_view = sotto_es
             If stato_view = 1 Then
-                Dim stato_view_canc, stato_view_canc_grf As Object
-                stato_view_canc = memorizza(, , , , , , , , , , , True)
-                stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
-                If stato_view_canc = "inizio" Then
+                Dim oggetto, azione As Object
+                oggetto = memorizza(, , , , , , , , , , , True)
+                azione = memorizza(, , , , , , , , , , , , , True)
+                If oggetto = "inizio" Then
                     Dim cons_stringa_testo_regola_att As Object = "Perform this addition. In this addition there is a double carry: first a ten and then a hundred."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -568,10 +568,10 @@ Partial Module ExerciseRunner6
             Dim stato_view As Object
             stato_view = sotto_es
             If stato_view = 1 Then
-                Dim stato_view_canc, stato_view_canc_grf As Object
-                stato_view_canc = memorizza(, , , , , , , , , , , True)
-                stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
-                If stato_view_canc = "inizio" Then
+                Dim oggetto, azione As Object
+                oggetto = memorizza(, , , , , , , , , , , True)
+                azione = memorizza(, , , , , , , , , , , , , True)
+                If oggetto = "inizio" Then
                     Dim cons_stringa_testo_regola_att As Object = "Do this addition. This addition also involves a double carry: first a ten and then a hundred."
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
@@ -628,10 +628,10 @@ Partial Module ExerciseRunner6
             Dim stato_view As Object
             stato_view = sotto_es
             If stato_view = 1 Then
-                Dim stato_view_canc, stato_view_canc_grf As Object
-                stato_view_canc = memorizza(, , , , , , , , , , , True)
-                stato_view_canc_grf = memorizza(, , , , , , , , , , , , , True)
-                If stato_view_canc = "inizio" Then
+                Dim oggetto, azione As Object
+                oggetto = memorizza(, , , , , , , , , , , True)
+                azione = memorizza(, , , , , , , , , , , , , True)
+                If oggetto = "inizio" Then
                     Dim cons_stringa_testo_regola_att As Object = "Another addition with a double carryover (or change)"
                     Dim cons_stringa_testo_on_click As Object = spieg_operaz
                     p_cons8(cons_stringa_testo_regola_att, 120, 16, 12, 2, True, cons_stringa_testo_on_click, 1)
