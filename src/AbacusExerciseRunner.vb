@@ -3,7 +3,7 @@
 ''' each one, the outer Select on ne chooses the step. The inner Select on sotto_es chooses between
 ''' two passes. Case 1 is the first pass and builds the step's screen. Case Is &gt; 1 covers every
 ''' later pass: it redraws nothing and only sets up the same answer check again. Locals are declared
-''' As Object and compared late-bound, as in ass_annotaz = "inizio", so the compiler does not check
+''' As Object and compared late-bound, as in oggetto = "inizio", so the compiler does not check
 ''' the types handed to the drawing and checking calls.
 ''' </summary>
 Module AbacusExerciseRunner
@@ -13,19 +13,19 @@ Module AbacusExerciseRunner
     ''' units, 9 tens, 3 hundreds, and that a double exchange took place.
     ''' </summary>
     Private Sub esercizio01()
-        Dim ass_annotaz As Object
+        Dim oggetto As Object
         ' Only the twelfth optional argument is passed. Each step compares the result with
         ' "inizio" to decide whether its screen is built on this pass.
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
-        Dim ass_i_duplice_scambio As Object
-        ass_i_duplice_scambio = memorizza(, , , , , , , , , , , , , True)
+        oggetto = memorizza(, , , , , , , , , , , True)
+        Dim azione As Object
+        azione = memorizza(, , , , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        ' When ass_annotaz is not "inizio", this first pass does nothing at all.
-                        If ass_annotaz = "inizio" Then
+                        ' When oggetto is not "inizio", this first pass does nothing at all.
+                        If oggetto = "inizio" Then
                             ' Called only on the first step. Step 2 does not call p_abaco and
                             ' works with the abacus built here.
                             Call scarica_es()
@@ -53,7 +53,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Dim testo1 As Object = "Answer the questions written next to the abacus by choosing the correct answer."
                             Dim spieg As Object = ""
                             Call p_cons8(testo1, 80, 16, 12, 9, True, spieg, 1)
@@ -134,16 +134,16 @@ Module AbacusExerciseRunner
     ''' 5 = 297.
     ''' </summary>
     Private Sub esercizio02()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
-        Dim ass_i_duplice_scambio As Object
-        ass_i_duplice_scambio = memorizza(, , , , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
+        Dim azione As Object
+        azione = memorizza(, , , , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scrivi As Object = "THE DOUBLE EXCHANGE: starting from the number 302 represented on the abacus, remove 5 units by right‑clicking five times on the white unit card; observe what happens and press 'Enter'."
@@ -166,7 +166,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Dim testo1 As Object = "Answer the questions written next to the abacus by choosing the correct answer."
                             Dim spieg As Object = ""
                             Call p_cons8(testo1, 80, 16, 12, 9, True, spieg, 1)
@@ -236,16 +236,16 @@ Module AbacusExerciseRunner
     ''' answers are typed into the table.
     ''' </summary>
     Private Sub esercizio03()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
-        Dim ass_i_duplice_scambio As Object
-        ass_i_duplice_scambio = memorizza(, , , , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
+        Dim azione As Object
+        azione = memorizza(, , , , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scrivi As Object = "Answer the questions without changing the beads on the abacus, but by thinking mentally."
@@ -302,16 +302,16 @@ Module AbacusExerciseRunner
     ''' Exercise 4: same questions as exercise 3, on 502 minus 7.
     ''' </summary>
     Private Sub esercizio04()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
-        Dim ass_i_duplice_scambio As Object
-        ass_i_duplice_scambio = memorizza(, , , , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
+        Dim azione As Object
+        azione = memorizza(, , , , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scrivi As Object = "Answer the questions without changing the abacus, but by thinking mentally."
@@ -365,16 +365,16 @@ Module AbacusExerciseRunner
     ''' numbers: 203 - 45 for step 1 and 405 - 137 for step 2.
     ''' </summary>
     Private Sub esercizio05()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
-        Dim ass_i_duplice_scambio As Object
-        ass_i_duplice_scambio = memorizza(, , , , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
+        Dim azione As Object
+        azione = memorizza(, , , , , , , , , , , , , True)
 
         Select Case ne
             Case 1, 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scrivi5 As Object
@@ -415,16 +415,16 @@ Module AbacusExerciseRunner
     ''' Exercise 6: like exercise 5 with four-digit numbers, 2035 - 352 and 4047 - 1353.
     ''' </summary>
     Private Sub esercizio06()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
-        Dim ass_i_duplice_scambio As Object
-        ass_i_duplice_scambio = memorizza(, , , , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
+        Dim azione As Object
+        azione = memorizza(, , , , , , , , , , , , , True)
 
         Select Case ne
             Case 1, 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scrivi5 As Object
@@ -462,14 +462,14 @@ Module AbacusExerciseRunner
     ''' 3, 4, 5, 7 and 9 each ask for one digit. Step 10 closes the exercise.
     ''' </summary>
     Private Sub esercizio07()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scr_ris_no_ab As Object =
@@ -531,7 +531,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "Remove 4 units from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -550,7 +550,7 @@ Module AbacusExerciseRunner
             Case 3
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "2. do it with numbers: you can calculate 2 minus 4 by using the double exchange; " &
                                        "basically you compute 12 minus 4 and then write the result, which is 8."
@@ -565,14 +565,14 @@ Module AbacusExerciseRunner
                             ' digits rewritten by the exchange.
                             Dim tcol1 As Object = New Integer() {4}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                            Dim linee As Object = New Integer() {1, 0}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     ' Same expected digit as in Case 1, armed again without redrawing.
@@ -581,20 +581,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"8"}
                         Dim tcol1 As Object = New Integer() {4}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                        Dim linee As Object = New Integer() {1, 0}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 4
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "3. Now indicate how many tens remain after the double exchange and write this number where you see the cursor."
                             Dim ris4 As Object = ""
@@ -606,35 +606,35 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"9"}
                             Dim tcol1 As Object = New Integer() {3}
                             Dim tcol2 As Object = New Integer() {1}
-                            Dim adx_onori_prinzat1 As Object = New Integer() {1}
+                            Dim linee As Object = New Integer() {1}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
                     Case Is > 1
                         Dim ris7 As Object = "Write the result"
                         Dim stxl As Object = New String() {"9"}
                         Dim tcol1 As Object = New Integer() {3}
                         Dim tcol2 As Object = New Integer() {1}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1}
+                        Dim linee As Object = New Integer() {1}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 5
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "4. Now indicate how many hundreds remain after the double exchange and write this number where you see the cursor."
                             Dim ris4 As Object = ""
@@ -645,35 +645,35 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"3"}
                             Dim tcol1 As Object = New Integer() {2}
                             Dim tcol2 As Object = New Integer() {1}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
                     Case Is > 1
                         Dim ris7 As Object = "Write the result"
                         Dim stxl As Object = New String() {"3"}
                         Dim tcol1 As Object = New Integer() {2}
                         Dim tcol2 As Object = New Integer() {1}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
 
             Case 6
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "5. Remove the 3 tens from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -692,7 +692,7 @@ Module AbacusExerciseRunner
             Case 7
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "6. Now do it with numbers: calculate 9 minus 3 and write " &
                                        "the result in the box where you see the cursor."
@@ -704,14 +704,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"6"}
                             Dim tcol1 As Object = New Integer() {3}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -719,20 +719,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"6"}
                         Dim tcol1 As Object = New Integer() {3}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 8
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "7. Remove 1 hundred from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -750,7 +750,7 @@ Module AbacusExerciseRunner
             Case 9
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "8. Now do it with numbers: calculate 3 minus 1 and write " &
                                        "the result in the box where you see the cursor."
@@ -764,14 +764,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"2"}
                             Dim tcol1 As Object = New Integer() {2}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -779,22 +779,22 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"2"}
                         Dim tcol1 As Object = New Integer() {2}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 10
                 Select Case sotto_es
                     Case 1
-                        ass_annotaz = memorizza(, , , , , , , , , , , True)
-                        If ass_annotaz = "inizio" Then
+                        oggetto = memorizza(, , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             Dim scrivi As Object = "The operation is finished, you may proceed."
                             Call p_cons1(scrivi)
 
@@ -813,14 +813,14 @@ Module AbacusExerciseRunner
     ''' because 46 has none. The result is 458.
     ''' </summary>
     Private Sub esercizio08()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scr_ris_no_ab As Object =
@@ -871,7 +871,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "1. Remove 6 units from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -890,7 +890,7 @@ Module AbacusExerciseRunner
             Case 3
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "2. Now do it with numbers: you can calculate 4 minus 6 by performing the double exchange; " &
                                        "essentially you compute 14 minus 6 and then write the result, which is 8."
@@ -902,14 +902,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"8"}
                             Dim tcol1 As Object = New Integer() {4}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                            Dim linee As Object = New Integer() {1, 0}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -917,20 +917,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"8"}
                         Dim tcol1 As Object = New Integer() {4}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                        Dim linee As Object = New Integer() {1, 0}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 4
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "3. Now indicate how many tens remain after the double exchange and write this value where you see the cursor."
                             Dim ris4 As Object = ""
@@ -941,35 +941,35 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"9"}
                             Dim tcol1 As Object = New Integer() {3}
                             Dim tcol2 As Object = New Integer() {1}
-                            Dim adx_onori_prinzat1 As Object = New Integer() {1}
+                            Dim linee As Object = New Integer() {1}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
                     Case Is > 1
                         Dim ris7 As Object = "Write the result"
                         Dim stxl As Object = New String() {"9"}
                         Dim tcol1 As Object = New Integer() {3}
                         Dim tcol2 As Object = New Integer() {1}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1}
+                        Dim linee As Object = New Integer() {1}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 5
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "4. Now indicate how many hundreds remain after the double exchange and write this value where you see the cursor."
                             Dim ris4 As Object = ""
@@ -980,35 +980,35 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"4"}
                             Dim tcol1 As Object = New Integer() {2}
                             Dim tcol2 As Object = New Integer() {1}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
                     Case Is > 1
                         Dim ris7 As Object = "Write the result"
                         Dim stxl As Object = New String() {"4"}
                         Dim tcol1 As Object = New Integer() {2}
                         Dim tcol2 As Object = New Integer() {1}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
 
             Case 6
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "5. Remove the 4 tens from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -1026,7 +1026,7 @@ Module AbacusExerciseRunner
             Case 7
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "6. Now do it with numbers: calculate 9 minus 4 and write " &
                                        "the result in the box where you see the cursor."
@@ -1038,14 +1038,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"5"}
                             Dim tcol1 As Object = New Integer() {3}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1053,20 +1053,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"5"}
                         Dim tcol1 As Object = New Integer() {3}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 8
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "8. Now do it with numbers: calculate 4 minus 0 and write the result in the box where you see the cursor."
                             Dim ris4 As Object = ""
@@ -1080,14 +1080,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"4"}
                             Dim tcol1 As Object = New Integer() {2}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 6
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1095,22 +1095,22 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"4"}
                         Dim tcol1 As Object = New Integer() {2}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 6
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 9
                 Select Case sotto_es
                     Case 1
-                        ass_annotaz = memorizza(, , , , , , , , , , , True)
-                        If ass_annotaz = "inizio" Then
+                        oggetto = memorizza(, , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             Dim scrivi As Object = "The operation is finished, you may proceed."
                             Call p_cons1(scrivi)
 
@@ -1129,14 +1129,14 @@ Module AbacusExerciseRunner
     ''' 2584. The exchange starts in the tens and reaches the thousands through the empty hundreds.
     ''' </summary>
     Private Sub esercizio09()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scr_ris_no_ab As Object =
@@ -1189,7 +1189,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "1. Remove 2 units from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -1207,7 +1207,7 @@ Module AbacusExerciseRunner
             Case 3
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "2. Now do it with numbers: calculate 6 minus 2 and write " &
                                        "the result in the box where you see the cursor."
@@ -1219,14 +1219,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"4"}
                             Dim tcol1 As Object = New Integer() {5}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1234,20 +1234,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"4"}
                         Dim tcol1 As Object = New Integer() {5}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 4
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "3. Remove 6 tens from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -1266,7 +1266,7 @@ Module AbacusExerciseRunner
             Case 5
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "4. Now do it with numbers: you can calculate 4 minus 6 by performing the double exchange; " &
                                        "essentially you compute 14 minus 6 and then write the result, which is 8."
@@ -1278,35 +1278,35 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"8"}
                             Dim tcol1 As Object = New Integer() {4}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                            Dim linee As Object = New Integer() {1, 0}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
                     Case Is > 1
                         Dim ris7 As Object = "Write the result"
                         Dim stxl As Object = New String() {"8"}
                         Dim tcol1 As Object = New Integer() {4}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                        Dim linee As Object = New Integer() {1, 0}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 6
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "5. Now indicate how many hundreds remain after the double exchange and write this value where you see the cursor."
                             Dim ris4 As Object = ""
@@ -1317,14 +1317,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"9"}
                             Dim tcol1 As Object = New Integer() {3}
                             Dim tcol2 As Object = New Integer() {1}
-                            Dim adx_onori_prinzat1 As Object = New Integer() {1}
+                            Dim linee As Object = New Integer() {1}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1332,21 +1332,21 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"9"}
                         Dim tcol1 As Object = New Integer() {3}
                         Dim tcol2 As Object = New Integer() {1}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1}
+                        Dim linee As Object = New Integer() {1}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 7
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "6. Now indicate how many thousands remain after the double exchange and write this value where you see the cursor."
                             Dim ris4 As Object = ""
@@ -1357,14 +1357,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"2"}
                             Dim tcol1 As Object = New Integer() {2}
                             Dim tcol2 As Object = New Integer() {1}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1372,20 +1372,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"2"}
                         Dim tcol1 As Object = New Integer() {2}
                         Dim tcol2 As Object = New Integer() {1}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 8
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "7. Remove the 4 hundreds from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -1403,7 +1403,7 @@ Module AbacusExerciseRunner
             Case 9
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "8. Now do it with numbers: calculate 9 minus 4 and write " &
                                        "the result in the box where you see the cursor."
@@ -1417,14 +1417,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"5"}
                             Dim tcol1 As Object = New Integer() {3}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1432,20 +1432,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"5"}
                         Dim tcol1 As Object = New Integer() {3}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 10
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "8. Now do it with numbers: calculate 2 minus 0 and write the result in the box where you see the cursor."
                             Dim ris4 As Object = ""
@@ -1458,14 +1458,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"2"}
                             Dim tcol1 As Object = New Integer() {2}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1473,22 +1473,22 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"2"}
                         Dim tcol1 As Object = New Integer() {2}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 11
                 Select Case sotto_es
                     Case 1
-                        ass_annotaz = memorizza(, , , , , , , , , , , True)
-                        If ass_annotaz = "inizio" Then
+                        oggetto = memorizza(, , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             Dim scrivi As Object = "The operation is finished, you may proceed."
                             Call p_cons1(scrivi)
 
@@ -1506,14 +1506,14 @@ Module AbacusExerciseRunner
     ''' Exercise 10: 5037 - 2543 in twelve steps. The abacus goes 5037 → 5034 → 4994 → 4494 → 2494.
     ''' </summary>
     Private Sub esercizio10()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scr_ris_no_ab As Object =
@@ -1562,7 +1562,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "1. Remove 3 units from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -1580,7 +1580,7 @@ Module AbacusExerciseRunner
             Case 3
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "2. Now do it with numbers: calculate 7 minus 3 and write " &
                                        "the result in the box where you see the cursor."
@@ -1592,14 +1592,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"4"}
                             Dim tcol1 As Object = New Integer() {5}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1607,20 +1607,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"4"}
                         Dim tcol1 As Object = New Integer() {5}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 4
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "3. Remove 4 tens from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -1639,7 +1639,7 @@ Module AbacusExerciseRunner
             Case 5
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "4. Now do it with numbers: you can calculate 3 minus 4 by performing the double exchange; " &
                                        "essentially you compute 13 minus 4 and then write the result, which is 9."
@@ -1651,35 +1651,35 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"9"}
                             Dim tcol1 As Object = New Integer() {4}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                            Dim linee As Object = New Integer() {1, 0}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
                     Case Is > 1
                         Dim ris7 As Object = "Write the result"
                         Dim stxl As Object = New String() {"9"}
                         Dim tcol1 As Object = New Integer() {4}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1, 0}
+                        Dim linee As Object = New Integer() {1, 0}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 6
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "5. Now indicate how many hundreds remain after the double exchange and write this value where you see the cursor."
                             Dim ris4 As Object = ""
@@ -1690,14 +1690,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"9"}
                             Dim tcol1 As Object = New Integer() {3}
                             Dim tcol2 As Object = New Integer() {1}
-                            Dim adx_onori_prinzat1 As Object = New Integer() {1}
+                            Dim linee As Object = New Integer() {1}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1705,21 +1705,21 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"9"}
                         Dim tcol1 As Object = New Integer() {3}
                         Dim tcol2 As Object = New Integer() {1}
-                        Dim adx_onori_prinzat1 As Object = New Integer() {1}
+                        Dim linee As Object = New Integer() {1}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 7
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "6. Now indicate how many thousands remain after the double exchange and write this value where you see the cursor."
                             Dim ris4 As Object = ""
@@ -1730,14 +1730,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"4"}
                             Dim tcol1 As Object = New Integer() {2}
                             Dim tcol2 As Object = New Integer() {1}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1745,20 +1745,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"4"}
                         Dim tcol1 As Object = New Integer() {2}
                         Dim tcol2 As Object = New Integer() {1}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 8
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "7. Remove the 5 hundreds from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -1776,7 +1776,7 @@ Module AbacusExerciseRunner
             Case 9
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "8. Now do it with numbers: calculate 9 minus 5 and write " &
                                        "the result in the box where you see the cursor."
@@ -1790,14 +1790,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"4"}
                             Dim tcol1 As Object = New Integer() {3}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1805,20 +1805,20 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"4"}
                         Dim tcol1 As Object = New Integer() {3}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                 End Select
 
             Case 10
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "9. Remove the 2 thousands from the abacus using the mouse buttons and press 'Enter'."
                             Dim eg As Object = spieg_abaco
@@ -1836,7 +1836,7 @@ Module AbacusExerciseRunner
             Case 11
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "10. Now do it with numbers: calculate 4 minus 2 and write the result in the box where you see the cursor."
                             Dim ris4 As Object = ""
@@ -1849,14 +1849,14 @@ Module AbacusExerciseRunner
                             Dim stxl As Object = New String() {"2"}
                             Dim tcol1 As Object = New Integer() {2}
                             Dim tcol2 As Object = New Integer() {4}
-                            Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                            Dim linee As Object = New Integer(0) {}
                             Dim ris6 As Object = New Object() {ris7}
                             Dim ris12 As Object = New Integer(0) {}
 
                             Dim ts As Object = 1
                             Dim spt As Object = 7
                             Dim spln As Object = 5
-                            Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                            Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
                         End If
 
                     Case Is > 1
@@ -1864,22 +1864,22 @@ Module AbacusExerciseRunner
                         Dim stxl As Object = New String() {"2"}
                         Dim tcol1 As Object = New Integer() {2}
                         Dim tcol2 As Object = New Integer() {4}
-                        Dim adx_onori_prinzat1 As Object = New Integer(0) {}
+                        Dim linee As Object = New Integer(0) {}
                         Dim ris6 As Object = New Object() {ris7}
                         Dim ris12 As Object = New Integer(0) {}
 
                         Dim ts As Object = 1
                         Dim spt As Object = 7
                         Dim spln As Object = 5
-                        Call att_operaz_2(stxl, tcol1, tcol2, adx_onori_prinzat1, ris6, ris12, spt, spln, ts)
+                        Call att_operaz_2(stxl, tcol1, tcol2, linee, ris6, ris12, spt, spln, ts)
 
                 End Select
 
             Case 12
                 Select Case sotto_es
                     Case 1
-                        ass_annotaz = memorizza(, , , , , , , , , , , True)
-                        If ass_annotaz = "inizio" Then
+                        oggetto = memorizza(, , , , , , , , , , , True)
+                        If oggetto = "inizio" Then
                             Dim scrivi As Object = "The operation is finished, you may proceed."
                             Call p_cons1(scrivi)
 
@@ -1898,14 +1898,14 @@ Module AbacusExerciseRunner
     ''' att_operaz_2 call.
     ''' </summary>
     Private Sub esercizio11()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scr_ris_no_ab As Object =
@@ -1954,7 +1954,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "Perform 3 minus 5 by doing the double exchange; " &
                                                      "essentially you calculate 13 minus 5 and then write the result, which is 8."
@@ -1971,7 +1971,7 @@ Module AbacusExerciseRunner
                             ' prompt shown by p_cons8: 13 - 5 = 8. The rest follow domande in
                             ' order: 9 tens and 3 hundreds after the exchange, then 9 - 2 = 7 and
                             ' 3 - 0 = 3. Read from left, the result is 378 = 403 - 25.
-                            Dim rispostetto As Object = New String() _
+                            Dim risposte As Object = New String() _
                                                   {"8", "9", "3", "7", "3"}
                             ' One tcol1 and one tcol2 value per answer, by position. tcol1 uses
                             ' the ypo column numbers: units are column 4, tens 3, hundreds 2, and
@@ -1980,12 +1980,12 @@ Module AbacusExerciseRunner
                             Dim tcol1 As Object = New Integer() {4, 3, 2, 3, 2}
                             Dim tcol2 As Object = New Integer() {4, 1, 1, 4, 4}
 
-                            ' Zero-based positions in rispostetto of the two entries whose tcol2
+                            ' Zero-based positions in risposte of the two entries whose tcol2
                             ' is 1: position 1 holds the tens and position 2 the hundreds
                             ' rewritten by the exchange. Inserting answers before them shifts both
                             ' numbers.
-                            Dim firsttime As Object = New Integer() {1, 2}
-                            Dim adx_onori_prinzat1 As Object = domande
+                            Dim linee As Object = New Integer() {1, 2}
+                            Dim frasi As Object = domande
 
 
                             ' One entry per question in domande, four here.
@@ -1997,9 +1997,9 @@ Module AbacusExerciseRunner
                             Dim spt As Object = 6
                             Dim spln As Object = 5
 
-                            ' Unlike the single-answer steps, the fourth position takes firsttime
-                            ' and the fifth takes the question list.
-                            Call att_operaz_2(rispostetto, tcol1, tcol2, firsttime, adx_onori_prinzat1, ab, spt, spln, singolar)
+                            ' Unlike the single-answer steps, linee holds two positions and the
+                            ' fifth argument is the question list.
+                            Call att_operaz_2(risposte, tcol1, tcol2, linee, frasi, ab, spt, spln, singolar)
 
                         End If
                     Case Is > 1
@@ -2008,13 +2008,13 @@ Module AbacusExerciseRunner
                   "Write how many hundreds there are after the double exchange.",
                  "Compute 9 minus 2.", "Compute 3 minus 0."}
 
-                        Dim rispostetto As Object = New String() _
+                        Dim risposte As Object = New String() _
                                      {"8", "9", "3", "7", "3"}
 
                         Dim tcol1 As Object = New Integer() {4, 3, 2, 3, 2}
                         Dim tcol2 As Object = New Integer() {4, 1, 1, 4, 4}
-                        Dim adx_onori_prinzat1 As Object = domande
-                        Dim firsttime As Object = New Integer() {1, 2}
+                        Dim frasi As Object = domande
+                        Dim linee As Object = New Integer() {1, 2}
 
                         Dim ab As Object =
                      New Integer() {1, 2, 3, 4}
@@ -2024,7 +2024,7 @@ Module AbacusExerciseRunner
                         Dim spt As Object = 6
                         Dim spln As Object = 5
 
-                        Call att_operaz_2(rispostetto, tcol1, tcol2, firsttime, adx_onori_prinzat1, ab, spt, spln, singolar)
+                        Call att_operaz_2(risposte, tcol1, tcol2, linee, frasi, ab, spt, spln, singolar)
 
                 End Select
         End Select
@@ -2034,14 +2034,14 @@ Module AbacusExerciseRunner
     ''' takes from the hundreds, which go from 4 to 3.
     ''' </summary>
     Private Sub esercizio12()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scr_ris_no_ab As Object =
@@ -2089,7 +2089,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "Perform 3 minus 5 by doing the double exchange; " &
                                                      "essentially you calculate 13 minus 5 and then write the result, which is 8."
@@ -2106,14 +2106,14 @@ Module AbacusExerciseRunner
                             ' 13 - 5 = 8, then 9 tens and 3 hundreds after the exchange, then 9 -
                             ' 2 = 7, 3 - 2 = 1 and 3 - 0 = 3 thousands, giving 3178. The first
                             ' answer goes with the p_cons8 prompt and the other five with domande.
-                            Dim rispostetto As Object = New String() _
+                            Dim risposte As Object = New String() _
                                                   {"8", "9", "3", "7", "1", "3"}
                             ' Four-digit layout: units in column 5, thousands in column 2.
                             Dim tcol1 As Object = New Integer() {5, 4, 3, 4, 3, 2}
                             Dim tcol2 As Object = New Integer() {4, 1, 1, 4, 4, 4}
 
-                            Dim firsttime As Object = New Integer() {1, 2}
-                            Dim adx_onori_prinzat1 As Object = domande
+                            Dim linee As Object = New Integer() {1, 2}
+                            Dim frasi As Object = domande
 
 
                             Dim ab As Object =
@@ -2124,7 +2124,7 @@ Module AbacusExerciseRunner
                             Dim spt As Object = 7
                             Dim spln As Object = 5
 
-                            Call att_operaz_2(rispostetto, tcol1, tcol2, firsttime, adx_onori_prinzat1, ab, spt, spln, singolar)
+                            Call att_operaz_2(risposte, tcol1, tcol2, linee, frasi, ab, spt, spln, singolar)
 
                         End If
                     Case Is > 1
@@ -2135,13 +2135,13 @@ Module AbacusExerciseRunner
                   "Compute 3 minus 2.",
                   "Compute 3 minus 0."}
 
-                        Dim rispostetto As Object = New String() _
+                        Dim risposte As Object = New String() _
                                      {"8", "9", "3", "7", "1", "3"}
 
                         Dim tcol1 As Object = New Integer() {5, 4, 3, 4, 3, 2}
                         Dim tcol2 As Object = New Integer() {4, 1, 1, 4, 4, 4}
-                        Dim adx_onori_prinzat1 As Object = domande
-                        Dim firsttime As Object = New Integer() {1, 2}
+                        Dim frasi As Object = domande
+                        Dim linee As Object = New Integer() {1, 2}
 
                         Dim ab As Object =
                      New Integer() {1, 2, 3, 4, 5}
@@ -2151,7 +2151,7 @@ Module AbacusExerciseRunner
                         Dim spt As Object = 7
                         Dim spln As Object = 5
 
-                        Call att_operaz_2(rispostetto, tcol1, tcol2, firsttime, adx_onori_prinzat1, ab, spt, spln, singolar)
+                        Call att_operaz_2(risposte, tcol1, tcol2, linee, frasi, ab, spt, spln, singolar)
 
                 End Select
         End Select
@@ -2162,14 +2162,14 @@ Module AbacusExerciseRunner
     ''' thousands.
     ''' </summary>
     Private Sub esercizio13()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scr_ris_no_ab As Object =
@@ -2217,7 +2217,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "Compute 6 minus 4."
                             Dim ris0 As Object = ""
@@ -2236,7 +2236,7 @@ Module AbacusExerciseRunner
                             ' 6 - 4 = 2 units, then 10 - 2 = 8 tens, then 9 hundreds and 3
                             ' thousands after the exchange, then 9 - 2 = 7 hundreds and 3 - 1 = 2
                             ' thousands: 2782.
-                            Dim rispostetto As Object = New String() _
+                            Dim risposte As Object = New String() _
                                                   {"2", "8", "9", "3", "7", "2"}
                             Dim tcol1 As Object = New Integer() {5, 4, 3, 2, 3, 2}
                             Dim tcol2 As Object = New Integer() {4, 4, 1, 1, 4, 4}
@@ -2245,8 +2245,8 @@ Module AbacusExerciseRunner
                             ' rewritten by the exchange, the entries with tcol2 = 1. They sit one
                             ' place later than in esercizio11 and esercizio12 because the units
                             ' answer, 6 - 4, comes first here.
-                            Dim firsttime As Object = New Integer() {2, 3}
-                            Dim adx_onori_prinzat1 As Object = domande
+                            Dim linee As Object = New Integer() {2, 3}
+                            Dim frasi As Object = domande
 
 
                             Dim ab As Object =
@@ -2257,7 +2257,7 @@ Module AbacusExerciseRunner
                             Dim spt As Object = 7
                             Dim spln As Object = 5
 
-                            Call att_operaz_2(rispostetto, tcol1, tcol2, firsttime, adx_onori_prinzat1, ab, spt, spln, singolar)
+                            Call att_operaz_2(risposte, tcol1, tcol2, linee, frasi, ab, spt, spln, singolar)
 
                         End If
                     Case Is > 1
@@ -2270,13 +2270,13 @@ Module AbacusExerciseRunner
                                "Compute 3 minus 1."}
 
 
-                        Dim rispostetto As Object = New String() _
+                        Dim risposte As Object = New String() _
                                      {"2", "8", "9", "3", "7", "2"}
 
                         Dim tcol1 As Object = New Integer() {5, 4, 3, 2, 3, 2}
                         Dim tcol2 As Object = New Integer() {4, 4, 1, 1, 4, 4}
-                        Dim adx_onori_prinzat1 As Object = domande
-                        Dim firsttime As Object = New Integer() {2, 3}
+                        Dim frasi As Object = domande
+                        Dim linee As Object = New Integer() {2, 3}
 
                         Dim ab As Object =
                      New Integer() {1, 2, 3, 4, 5}
@@ -2286,7 +2286,7 @@ Module AbacusExerciseRunner
                         Dim spt As Object = 7
                         Dim spln As Object = 5
 
-                        Call att_operaz_2(rispostetto, tcol1, tcol2, firsttime, adx_onori_prinzat1, ab, spt, spln, singolar)
+                        Call att_operaz_2(risposte, tcol1, tcol2, linee, frasi, ab, spt, spln, singolar)
 
                 End Select
         End Select
@@ -2295,14 +2295,14 @@ Module AbacusExerciseRunner
     ''' Exercise 14: 5037 - 2364 = 2673, with the same step layout as exercise 13.
     ''' </summary>
     Private Sub esercizio14()
-        Dim ass_annotaz As Object
-        ass_annotaz = memorizza(, , , , , , , , , , , True)
+        Dim oggetto As Object
+        oggetto = memorizza(, , , , , , , , , , , True)
 
         Select Case ne
             Case 1
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
                             Call scarica_es()
 
                             Dim scr_ris_no_ab As Object =
@@ -2350,7 +2350,7 @@ Module AbacusExerciseRunner
             Case 2
                 Select Case sotto_es
                     Case 1
-                        If ass_annotaz = "inizio" Then
+                        If oggetto = "inizio" Then
 
                             Dim scrivi As Object = "Compute 7 minus 4."
                             Dim ris0 As Object = ""
@@ -2366,15 +2366,15 @@ Module AbacusExerciseRunner
 
                             ' 7 - 4 = 3, 13 - 6 = 7, then 9 hundreds and 4 thousands after the
                             ' exchange, then 9 - 3 = 6 and 4 - 2 = 2: 2673.
-                            Dim rispostetto As Object = New String() _
+                            Dim risposte As Object = New String() _
                                                   {"3", "7", "9", "4", "6", "2"}
                             Dim tcol1 As Object = New Integer() {5, 4, 3, 2, 3, 2}
                             Dim tcol2 As Object = New Integer() {4, 4, 1, 1, 4, 4}
 
                             ' Zero-based positions 2 and 3, the hundreds and thousands with tcol2
                             ' = 1, as in exercise 13.
-                            Dim firsttime As Object = New Integer() {2, 3}
-                            Dim adx_onori_prinzat1 As Object = domande
+                            Dim linee As Object = New Integer() {2, 3}
+                            Dim frasi As Object = domande
 
 
                             Dim ab As Object =
@@ -2385,7 +2385,7 @@ Module AbacusExerciseRunner
                             Dim spt As Object = 7
                             Dim spln As Object = 5
 
-                            Call att_operaz_2(rispostetto, tcol1, tcol2, firsttime, adx_onori_prinzat1, ab, spt, spln, singolar)
+                            Call att_operaz_2(risposte, tcol1, tcol2, linee, frasi, ab, spt, spln, singolar)
 
                         End If
                     Case Is > 1
@@ -2398,13 +2398,13 @@ Module AbacusExerciseRunner
                                "Compute 4 minus 2."}
 
 
-                        Dim rispostetto As Object = New String() _
+                        Dim risposte As Object = New String() _
                                      {"3", "7", "9", "4", "6", "2"}
 
                         Dim tcol1 As Object = New Integer() {5, 4, 3, 2, 3, 2}
                         Dim tcol2 As Object = New Integer() {4, 4, 1, 1, 4, 4}
-                        Dim adx_onori_prinzat1 As Object = domande
-                        Dim firsttime As Object = New Integer() {2, 3}
+                        Dim frasi As Object = domande
+                        Dim linee As Object = New Integer() {2, 3}
 
                         Dim ab As Object =
                      New Integer() {1, 2, 3, 4, 5}
@@ -2414,7 +2414,7 @@ Module AbacusExerciseRunner
                         Dim spt As Object = 7
                         Dim spln As Object = 5
 
-                        Call att_operaz_2(rispostetto, tcol1, tcol2, firsttime, adx_onori_prinzat1, ab, spt, spln, singolar)
+                        Call att_operaz_2(risposte, tcol1, tcol2, linee, frasi, ab, spt, spln, singolar)
 
                 End Select
         End Select
