@@ -64,10 +64,8 @@ Module ExerciseModule9
                         End If
                     Case Is > 1
                         ' The local num and num_v of the Case 1 branch are out of scope here, so
-                        ' num_v is taken again from the same list of differences.
-                        Dim num_v As Object
-                        num_v = Choose(ne, 38, 0, 18, 0, 37, 0, 82, 0, 192, 0, 328, 0)
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
+                        ' the difference is taken again from the same list.
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(Choose(ne, 38, 0, 18, 0, 37, 0, 82, 0, 192, 0, 328, 0), 3, 0, True)
                 End Select
             ' Even steps call neither scarica_es nor p_abaco. They add question labels and answer
             ' choices beside the abacus that is already on screen.
@@ -331,8 +329,7 @@ Module ExerciseModule9
                             attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                         End If
                     Case Is > 1
-                        Dim num_v As Object = 48
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(48, 3, 0, True)
                 End Select
             Case 3
                 Select Case sotto_es
@@ -565,8 +562,7 @@ Module ExerciseModule9
                             attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                         End If
                     Case Is > 1
-                        Dim num_v As Object = 68
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(68, 3, 0, True)
                 End Select
             Case 3
                 Select Case sotto_es
@@ -797,8 +793,7 @@ Module ExerciseModule9
                             attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                         End If
                     Case Is > 1
-                        Dim num_v As Object = 311
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(311, 3, 0, True)
                 End Select
             Case 3
                 Select Case sotto_es
@@ -1081,8 +1076,7 @@ Module ExerciseModule9
                             attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
                         End If
                     Case Is > 1
-                        Dim num_v As Object = 132
-                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(num_v, 3, 0, True)
+                        attiva_blocch_abaco_carte.att_abaco_mod_ok2(132, 3, 0, True)
                 End Select
             Case 3
                 Select Case sotto_es
