@@ -295,7 +295,7 @@ Module ExerciseRunner18
 
                     Case Is > 1
 
-                        attiva.att_operaz({"0", "5", "2", "6"}, {5, 4, 3, 2}, {4, 4, 4, 4}, New Integer(0) {}, {"Write the result"}, New Integer(0) {}, 6, 5, 1)
+                        attiva.att_operaz({"0", "5", "2", "6"}, {5, 4, 3, 2}, {4, 4, 4, 4}, New Integer(0) {}, {"Write the result"}, New Integer(0) {}, 7, 5, 1)
                 End Select
 
             Case 4
@@ -329,7 +329,7 @@ Module ExerciseRunner18
                         Select Case memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                             Case "inizio"
                                 p_cons3("Do the operation on the grid (read the explanations beside it).", spieg_operaz, 1)
-                                p_operaz(300, 380, 30, 30, 7, 5, {"", "", "", "", "", "", "", ""}, {2, 3, 4, 5, 2, 3, 4, 5}, {2, 2, 2, 2, 3, 3, 3, 3}, {2}, {4}, {4}, 18, 0)
+                                p_operaz(300, 380, 30, 30, 7, 5, {"", "", "", "", "", "", "", "", "", ""}, {2, 3, 4, 5, 6, 2, 3, 4, 5, 6}, {2, 2, 2, 2, 2, 3, 3, 3, 3, 3}, {2}, {4}, {5}, 18, 0)
                                 ' Here the pupil types the whole operation, then the result units
                                 ' first: 0, 5, 7, 2. This reads 2750 because 9000 - 6250 = 2750.
                                 attiva.att_operaz({"9", "0", "0", "0", "-", "6", "2", "5", "0", "=", "0", "5", "7", "2"}, {2, 3, 4, 5, 6, 2, 3, 4, 5, 6, 5, 4, 3, 2}, {2, 2, 2, 2, 2, 3, 3, 3, 3, 3, 4, 4, 4, 4}, {10}, {"Write the result"}, New Integer(0) {}, 7, 5, 0)

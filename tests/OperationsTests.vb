@@ -202,6 +202,26 @@ Public Class OperationsTests
     End Sub
 
     <Test>
+    Public Sub Lesson56FourDigitSubtractionIsWrittenWholeOnTheGrid()
+        TP.OpenLesson(56)
+        esercx = 2
+        MainForm.inizio.PerformClick()
+        GoOn()
+        Enter(t2_t(1), "3800+2450")
+        GoOn()
+        Grid("0526" & vbCr)
+        GoOn()
+        Enter(t2_t(2), "9000-6250")
+        GoOn()
+        Grid("9000-6250=0572" & vbCr)
+        AssertRight()
+        ' The sign and the equals sign are written like the digits, and the line runs under them.
+        Assert.That(Square(6, 2, 7).ForeColor, [Is].EqualTo(Square(2, 2, 7).ForeColor))
+        Assert.That(Square(6, 3, 7).ForeColor, [Is].EqualTo(Square(2, 3, 7).ForeColor))
+        Assert.That(lin_t(1).Right, [Is].EqualTo(Square(6, 3, 7).Right))
+    End Sub
+
+    <Test>
     Public Sub Lesson12SecondCheckEmptiesTheWrongSquares()
         TP.OpenLesson(12)
         ' Exercise 9: the addition written again with the addends swapped.
