@@ -294,7 +294,7 @@ Module MeasureExercises
                 End If
 
             ElseIf sotto_es > 1 Then
-                att_risposte_c(New Integer() {5, 2, 6}, False)
+                att_risposte_c(New Integer() {1}, False)
             End If
         ElseIf ne = 3 Then
             If sotto_es = 1 Then
@@ -399,7 +399,7 @@ Module MeasureExercises
                 End If
 
             ElseIf sotto_es > 1 Then
-                att_risposte_c(New Integer() {5, 2, 6}, False)
+                att_risposte_c(New Integer() {1}, False)
             End If
         End If
     End Sub
